@@ -586,12 +586,12 @@ Public Class Form1
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Panel1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub Panel1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, Panel1.DragDrop
         ' Each dropped item clears colFiles, so only the last item counts. A directory contributes
         ' its files matching "vidlog*" from that directory alone, not subdirectories; a plain file
         ' is taken as it is. The list is then sorted by number and the first file is opened.
         Try
-            Dim Files As String() = e.Data.GetData("FileNameW", True)
+            Dim Files As String() = e.Data.GetData(DataFormats.FileDrop, True)
             Dim f As String
             For Each f In Files
                 Dim name As String = f
@@ -633,7 +633,7 @@ Public Class Form1
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Panel1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
+    Private Sub Panel1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter, Panel1.DragEnter
         ' Only drags that carry file names are accepted.
         If (e.Data.GetDataPresent("FileNameW", True)) Then
             e.Effect = DragDropEffects.Copy
@@ -1050,6 +1050,19 @@ Public Class Form1
 
         Panel1.Invalidate()
     End Sub
+
+    ''' <summary>
+    ''' The scrolling keys reach handleKeydown here, once: under Mono the arrow keys would only
+    ''' move the focus, and the scroll bar would add its own step to the others.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        Select Case keyData
+            Case Keys.Up, Keys.Down, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End
+                handleKeydown(New KeyEventArgs(keyData))
+                Return True
+        End Select
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 
     ''' <summary>
     ''' handler for the keydown on the scrollbar
@@ -1509,6 +1522,7 @@ Public Class Form1
             ' Clears marks from an earlier run before scanning.
             le.overrideColor = Color.White
             Dim words As String() = le.MessageString().Split(" "c)
+            If words.Length < 3 Then Continue For
             Select Case words(1)
                 Case "new:"
                     If allocdic.ContainsKey(words(2)) Then

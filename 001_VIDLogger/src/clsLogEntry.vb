@@ -4,6 +4,15 @@ Imports System.IO
 ''' </summary>
 Public Class clsLogEntry
 
+    Public Enum eLogLevel
+        LOG_LEVEL_TRACE = 0
+        LOG_LEVEL_DEBUG = 1
+        LOG_LEVEL_INFO = 2
+        LOG_LEVEL_WARN = 3
+        LOG_LEVEL_ERROR = 4
+        LOG_LEVEL_FATAL = 5
+    End Enum
+
     Public version As SByte
     Public totlen As UInt16
     Public logdate As String
@@ -56,10 +65,11 @@ Public Class clsLogEntry
             Case 5
                 version = 1
                 Dim tstr As String
-                tstr = a(0).Replace(".", ",")
+                Dim decimalSeparator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                tstr = a(0).Replace(":", "").Replace(".", decimalSeparator)
                 time = Double.Parse(tstr)
                 tstr = time.ToString("000000.000")
-                If tstr.IndexOf(",") < 6 Then
+                If tstr.IndexOf(decimalSeparator) < 6 Then
                     tstr = "0" & tstr
                 End If
                 tstr = tstr.Insert(2, ":")
@@ -73,10 +83,11 @@ Public Class clsLogEntry
                 version = 0
                 logdate = ""
                 Dim tstr As String
-                tstr = a(0).Replace(".", ",")
+                Dim decimalSeparator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                tstr = a(0).Replace(".", decimalSeparator)
                 time = Double.Parse(tstr)
                 tstr = time.ToString("000000.000")
-                If tstr.IndexOf(",") < 6 Then
+                If tstr.IndexOf(decimalSeparator) < 6 Then
                     tstr = "0" & tstr
                 End If
                 tstr = tstr.Insert(2, ":")
@@ -125,7 +136,8 @@ Public Class clsLogEntry
             ' Other version values read nothing further and leave the fields unchanged.
             str = br.ReadChars(strlen)
         End If
-
+        logdate = ""
+        timestr = time.ToString("000000.000").Insert(2, ":").Insert(5, ":")
 
     End Sub
     ''' <summary>

@@ -203,7 +203,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
             this.AdvancedFractionationSettingsData.LastTubeReached = this.cboLastTubeReached.Text;
             // The value stored is the input box's IntegerValue, not the raw text shown by
             // MaxFractions.
-            this.AdvancedFractionationSettingsData.MaxNumberOfFractions = this.txtMaxNumberOfFractions.IntegerValue;
+            this.AdvancedFractionationSettingsData.MaxNumberOfFractions = (int)this.txtMaxNumberOfFractions.IntegerValue;
             return this.AdvancedFractionationSettingsData;
         }
 

@@ -9,5 +9,10 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty
         ColumnTypeListChanged,
         BufferProRecipeListChanged,
         PhaseValueDictionaryChanged,
+        /// <summary>
+        /// A phase has published an exchange item to the others; the event data is a
+        /// StringCollection {source phase block name, item}.
+        /// </summary>
+        PhaseDataExchangeUpdated,
     }
 }

@@ -5,7 +5,6 @@ using System.Text;
 using CydaTra.UNICORN.API;
 using CydaTra.UNICORN.API.Domain;
 using CydaTra.UNICORN.API.PhaseAPI;
-using CydaTra.UNICORN.HIC.PhaseProperties.DescriptorTabbedPropertyProvider;
 
 
 namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty

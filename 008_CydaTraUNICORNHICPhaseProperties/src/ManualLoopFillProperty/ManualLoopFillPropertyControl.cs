@@ -9,7 +9,7 @@ using CydaTra.UNICORN.API.PhaseAPI;
 
 namespace CydaTra.UNICORN.HIC.PhaseProperties.ManualLoopFillProperty
 {
-    public partial class ManualLoopFillPropertyControl : PhasePropertyControl
+    public partial class ManualLoopFillPropertyControl : PhasePropertyControl, IManualLoopFillPropertyControl
     {
 
         #region Constructors

@@ -11,7 +11,7 @@ using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 
 namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
 {
-    public class MiscPropertyControl : PhasePropertyControl
+    public class MiscPropertyControl : PhasePropertyControl, IMiscPropertyControl
     {
         #region Attributes and Constants
 

@@ -383,7 +383,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty
             {
                 int eventTypeCode = genericEventArgs.eventTypeCode;
 
-                if (eventTypeCode == (int)EventTypeCode.UpdateFromPhaseDataExchangeItems)
+                if (eventTypeCode == (int)MethodSettingsProperty.GenericEventType.PhaseDataExchangeUpdated)
                 {
                     // Both entries are read without a length check, so the sender must always
                     // supply at least two strings.

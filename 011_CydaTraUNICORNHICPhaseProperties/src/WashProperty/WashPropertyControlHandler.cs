@@ -1,6 +1,6 @@
 using CydaTra.UNICORN.API;
 using CydaTra.UNICORN.API.PhaseAPI;
-using CydaTra.UNICORN.HIC.PhaseProperties.FractionationSettings;
+using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;
@@ -196,7 +196,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
         {
             var localArgs = args as GenericEventArgs;
             // Only phase data exchange messages are handled; all other generic events are ignored.
-            if (localArgs != null && localArgs.eventTypeCode == GenericEventTypes.PhaseDataExchange)
+            if (localArgs != null && localArgs.eventTypeCode == (int)GenericEventType.PhaseDataExchangeUpdated)
             {
                 // The data is expected to hold at least two entries, the sender block name and the
                 // message; fewer entries make the indexing below throw.
