@@ -16,9 +16,9 @@ Public Class clsFilterItem
     End Sub
 
     ''' <summary>
-    ''' What frmFilter's sorted list shows, for example "core (12)".
+    ''' What frmFilter's sorted list shows: the log name.
     ''' </summary>
     Public Overrides Function ToString() As String
-        Return _name & " (" & _counter & ")"
+        Return _name
     End Function
 End Class

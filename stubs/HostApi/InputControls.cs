@@ -56,12 +56,14 @@ namespace CydaTra.UNICORN.API.GUI.InputControls
             MaxValue = FromDouble(double.MaxValue);
         }
 
-        /// <summary>The value typed; while the text is not a number, the last valid value.</summary>
+        /// <summary>The value set, while the text still shows it; else the value typed; while the
+        /// text is not a number, the last valid value.</summary>
         public T Value
         {
             get
             {
                 T parsed;
+                if (Text == FormatValue(value, decimals, true)) return value;
                 return TryParse(Text, out parsed) ? parsed : value;
             }
             set
@@ -75,7 +77,8 @@ namespace CydaTra.UNICORN.API.GUI.InputControls
         /// rounds up instead, so that a lower limit is not shown below itself.</summary>
         public static string FormatValue(T value, int decimals, bool roundToNearest)
         {
-            double d = value.ToDouble(CultureInfo.InvariantCulture);
+            // A float is read as the decimal it shows (0.1f, not 0.10000000149), so rounding up keeps 0.1.
+            double d = value is float ? double.Parse(((float)(object)value).ToString("R", CultureInfo.InvariantCulture), CultureInfo.InvariantCulture) : value.ToDouble(CultureInfo.InvariantCulture);
             if (double.IsNaN(d)) return string.Empty;
             if (typeof(T) == typeof(float) || typeof(T) == typeof(double) || typeof(T) == typeof(decimal))
             {
@@ -135,6 +138,8 @@ namespace CydaTra.UNICORN.API.GUI.InputControls
     public class FloatInputBox : DecimalNumberInputBox<float>
     {
         public float FloatValue { get { return Value; } set { Value = value; } }
+        /// <summary>The flow mode a flow box was last limited in (SetFlowFieldLimits).</summary>
+        internal bool? LinearFlow;
     }
 
     /// <summary>An input box for a whole number.</summary>

@@ -148,10 +148,11 @@ namespace CydaTra.UNICORN.API.PhaseAPI
             Enqueue((m, p) => p.AddBlock(file, block, (int)index, target, -1, boundVariables));
         }
 
-        /// <summary>Imports a block, named block_(index), at sortOrder in target.</summary>
+        /// <summary>Imports a block, named block_(index), into target after what is there; the
+        /// library passes 0 for sortOrder and counts the block in its own positions.</summary>
         public void ImportBlock(string file, string block, int index, string target = "", int sortOrder = -1, params string[] boundVariables)
         {
-            Enqueue((m, p) => p.AddBlock(file, block, index, target, sortOrder, boundVariables));
+            Enqueue((m, p) => p.AddBlock(file, block, index, target, -1, boundVariables));
         }
 
         /// <summary>Imports instruction number instruction of a block in an instruction file at

@@ -109,6 +109,8 @@ namespace CydaTra.UNICORN.API.StandIn
         {
             MethodVariable v = FindVariable(name);
             if (v == null) { SetVariable(phase, name, null, ""); v = FindVariable(name); }
+            // The value stays volumetric; its readable text follows the new flow mode.
+            if (v.LinearFlow != linear && v.Value is float) v.Text = (linear ? GetLinearFlow((float)v.Value) : (float)v.Value).ToString(LocalNumberFormatInfo);
             v.LinearFlow = linear;
         }
 
@@ -167,6 +169,16 @@ namespace CydaTra.UNICORN.API.StandIn
             method.IsCIP = root.GetAttribute("isCIP") == "true";
             method.IsHETP = root.GetAttribute("isHETP") == "true";
             foreach (XmlElement v in root.SelectNodes("Variable")) method.Variables.Add(MethodVariable.Read(v));
+            // A method of another system is converted to this one, as the host converts it: values
+            // outside this system's ranges are moved to the nearest limit.
+            if (root.GetAttribute("system") != system.SystemName)
+                foreach (MethodVariable v in method.Variables)
+                {
+                    VariableInfo info = v.Value is float ? system.FindVariable(null, v.Name, null) : null;
+                    if (info == null || !info.HasRange || ((float)v.Value >= info.Min && (float)v.Value <= info.Max)) continue;
+                    v.Value = Math.Min(Math.Max((float)v.Value, info.Min), info.Max);
+                    v.Text = (v.LinearFlow ? method.GetLinearFlow((float)v.Value) : (float)v.Value).ToString(method.LocalNumberFormatInfo);
+                }
             foreach (XmlElement e in root.SelectNodes("Phase"))
             {
                 var p = new MethodPhase
@@ -337,20 +349,23 @@ namespace CydaTra.UNICORN.API.StandIn
         public string LinearFlowUnit { get { return System.LinearFlowUnit; } }
         public string FlowUnitForStrategy { get { return System.FlowUnit; } }
         public string ColumnNameOfAnyColumn { get { return System.AnyColumnName; } }
-        public bool ColumnTypeIsAny { get { return ColumnTypeName != System.Column.Name; } }
-        public float ColumnTypeDefaultFlow { get { return ColumnTypeIsAny ? 0f : System.ColumnDefaultFlow; } }
-        public float ColumnTypeLinearFlow { get { return ColumnTypeIsAny ? 0f : System.ColumnLinearFlow; } }
-        public float ColumnTypeMinPeakWidth { get { return ColumnTypeIsAny ? 0f : System.ColumnMinPeakWidth; } }
-        public float ColumnTypeVolume { get { return ColumnTypeIsAny ? 0f : System.ColumnVolume; } }
-        public TechniqueName ColumnTypeTechnique { get { return ColumnTypeIsAny ? TechniqueName.other : System.ColumnTechnique; } }
+        /// <summary>The method's column type in the data file (null for any column).</summary>
+        private ColumnInfo CurrentColumn { get { return System.FindColumn(ColumnTypeName); } }
+        public bool ColumnTypeIsAny { get { return CurrentColumn == null; } }
+        public float ColumnTypeDefaultFlow { get { return ColumnTypeIsAny ? 0f : CurrentColumn.DefaultFlow; } }
+        public float ColumnTypeLinearFlow { get { return ColumnTypeIsAny ? 0f : CurrentColumn.LinearFlow; } }
+        public float ColumnTypeMinPeakWidth { get { return ColumnTypeIsAny ? 0f : CurrentColumn.MinPeakWidth; } }
+        public float ColumnTypeVolume { get { return ColumnTypeIsAny ? 0f : CurrentColumn.Volume; } }
+        public TechniqueName ColumnTypeTechnique { get { return ColumnTypeIsAny ? TechniqueName.other : CurrentColumn.Technique; } }
         public NumberFormatInfo LocalNumberFormatInfo { get { return CultureInfo.CurrentCulture.NumberFormat; } }
         public string MethodSettingsBlockName { get { return System.MethodSettingsBlockName; } }
         public PhaseLogger gPII { get { return logger; } }
 
         public ColumnTypeData GetColumnTypeParameters(string columnTypeName)
         {
-            if (columnTypeName == System.Column.Name)
-                return new ColumnTypeData { Name = System.Column.Name, HardwareName = System.Column.HardwareName, MediaName = System.Column.MediaName, BedHeight = System.Column.BedHeight };
+            ColumnInfo column = System.FindColumn(columnTypeName);
+            if (column != null)
+                return new ColumnTypeData { Name = column.Type.Name, HardwareName = column.Type.HardwareName, MediaName = column.Type.MediaName, BedHeight = column.Type.BedHeight };
             return columnTypeName == System.AnyColumnName ? new ColumnTypeData { Name = columnTypeName, HardwareName = "", MediaName = "" } : null;
         }
 
@@ -359,9 +374,9 @@ namespace CydaTra.UNICORN.API.StandIn
             return System.Components.Select(c => new ComponentTypeInfo { DisplayName = c.DisplayName, IsEnabled = c.IsEnabled }).ToList();
         }
 
-        public float GetFlowFromLinearFlow(float linearFlow) { return System.FromLinearFlow(linearFlow); }
+        public float GetFlowFromLinearFlow(float linearFlow) { return SystemData.FromLinearFlow(linearFlow, ColumnTypeIsAny ? 0f : CurrentColumn.Diameter); }
 
-        public float GetLinearFlow(float flow) { return System.ToLinearFlow(flow); }
+        public float GetLinearFlow(float flow) { return SystemData.ToLinearFlow(flow, ColumnTypeIsAny ? 0f : CurrentColumn.Diameter); }
 
         public bool GetLinearFlowStatus(string variable)
         {

@@ -23,8 +23,16 @@ namespace CydaTra.UNICORN.API.StandIn
         public int Decimals;
     }
 
+    /// <summary>A column type of the data file.</summary>
+    public class ColumnInfo
+    {
+        public ColumnTypeData Type = new ColumnTypeData();
+        public TechniqueName Technique = TechniqueName.other;
+        public float Volume, Diameter, DefaultFlow, LinearFlow, MinPeakWidth;
+    }
+
     /// <summary>The data file: system name, units, components, strategy instructions and their
-    /// parameters, method variables' descriptions, the column and the initial method variables.</summary>
+    /// parameters, method variables' descriptions, the columns and the initial method variables.</summary>
     public class SystemData
     {
         public const string DefaultFileName = "StandInSystem.xml";
@@ -39,9 +47,12 @@ namespace CydaTra.UNICORN.API.StandIn
         public readonly List<MethodVariable> MethodVariables = new List<MethodVariable>();
         public readonly VariableInfo DefaultRange = new VariableInfo { HasRange = true, Min = 0, Max = 999999, Decimals = 2 };
 
-        public ColumnTypeData Column = new ColumnTypeData();
-        public TechniqueName ColumnTechnique = TechniqueName.other;
-        public float ColumnVolume, ColumnDiameter, ColumnDefaultFlow, ColumnLinearFlow, ColumnMinPeakWidth;
+        /// <summary>The columns of the data file; a new method starts with the first (Column).</summary>
+        public readonly List<ColumnInfo> Columns = new List<ColumnInfo>();
+        public ColumnTypeData Column { get { return Columns.Count > 0 ? Columns[0].Type : new ColumnTypeData(); } }
+
+        /// <summary>The column type of that name (null for the "any column" entry and unknown names).</summary>
+        public ColumnInfo FindColumn(string name) { return Columns.Find(c => c.Type.Name == name); }
 
         /// <summary>Reads the data file; without a path, StandInSystem.xml next to this assembly.</summary>
         public static SystemData Load(string path = null)
@@ -87,21 +98,24 @@ namespace CydaTra.UNICORN.API.StandIn
             XmlElement defaults = (XmlElement)system.SelectSingleNode("DefaultRange");
             if (defaults != null) { VariableInfo d = ReadInfo(defaults); data.DefaultRange.Min = d.Min; data.DefaultRange.Max = d.Max; data.DefaultRange.Decimals = d.Decimals; }
 
-            XmlElement column = (XmlElement)doc.DocumentElement.SelectSingleNode("Column");
-            data.AnyColumnName = column.GetAttribute("anyColumnName");
-            data.Column = new ColumnTypeData
-            {
-                Name = column.GetAttribute("name"),
-                HardwareName = column.GetAttribute("hardware"),
-                MediaName = column.GetAttribute("media"),
-                BedHeight = Float(column, "bedHeight"),
-            };
-            data.ColumnTechnique = (TechniqueName)Enum.Parse(typeof(TechniqueName), column.GetAttribute("technique"));
-            data.ColumnDiameter = Float(column, "diameter");
-            data.ColumnVolume = Float(column, "volume");
-            data.ColumnDefaultFlow = Float(column, "defaultFlow");
-            data.ColumnLinearFlow = Float(column, "linearFlow");
-            data.ColumnMinPeakWidth = Float(column, "minPeakWidth");
+            data.AnyColumnName = ((XmlElement)doc.DocumentElement.SelectSingleNode("Column")).GetAttribute("anyColumnName");
+            foreach (XmlElement column in doc.DocumentElement.SelectNodes("Column"))
+                data.Columns.Add(new ColumnInfo
+                {
+                    Type = new ColumnTypeData
+                    {
+                        Name = column.GetAttribute("name"),
+                        HardwareName = column.GetAttribute("hardware"),
+                        MediaName = column.GetAttribute("media"),
+                        BedHeight = Float(column, "bedHeight"),
+                    },
+                    Technique = (TechniqueName)Enum.Parse(typeof(TechniqueName), column.GetAttribute("technique")),
+                    Diameter = Float(column, "diameter"),
+                    Volume = Float(column, "volume"),
+                    DefaultFlow = Float(column, "defaultFlow"),
+                    LinearFlow = Float(column, "linearFlow"),
+                    MinPeakWidth = Float(column, "minPeakWidth"),
+                });
 
             foreach (XmlElement e in doc.DocumentElement.SelectNodes("MethodVariable"))
                 data.MethodVariables.Add(MethodVariable.Read(e));
@@ -132,16 +146,17 @@ namespace CydaTra.UNICORN.API.StandIn
             return best;
         }
 
-        /// <summary>Linear flow (LinearFlowUnit, cm/h) of a volumetric flow (ml/min) in the column.</summary>
-        public float ToLinearFlow(float flow)
+        /// <summary>Linear flow (LinearFlowUnit, cm/h) of a volumetric flow (ml/min) in a column of
+        /// that diameter (cm); unchanged without a diameter.</summary>
+        public static float ToLinearFlow(float flow, float diameter)
         {
-            double area = Math.PI * ColumnDiameter * ColumnDiameter / 4;
+            double area = Math.PI * diameter * diameter / 4;
             return area > 0 ? (float)(flow * 60 / area) : flow;
         }
 
-        public float FromLinearFlow(float linearFlow)
+        public static float FromLinearFlow(float linearFlow, float diameter)
         {
-            double area = Math.PI * ColumnDiameter * ColumnDiameter / 4;
+            double area = Math.PI * diameter * diameter / 4;
             return area > 0 ? (float)(linearFlow * area / 60) : linearFlow;
         }
 

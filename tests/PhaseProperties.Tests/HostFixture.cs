@@ -2,6 +2,11 @@ using System.IO;
 using System.Windows.Forms;
 using CydaTra.UNICORN.API.PhaseAPI;
 using CydaTra.UNICORN.API.StandIn;
+using Xunit;
+
+// The panel tests show forms and dialogs, found through Application.OpenForms, on one X display:
+// test classes run in parallel would take or close each other's dialogs. They run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 /// <summary>Host steps the panel tests share: a method on the stand-in, a panel bound to a phase
 /// of it, a save to file and a load back.</summary>

@@ -23,13 +23,13 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty
         public bool ForceRange { get; set; }
 
         /// <summary>
-        /// The range as "[min - max]" with the given decimals; the minimum is rounded up so it is
-        /// never shown below the real limit.
+        /// The range (of the cells of the row given) as "[min - max]" with the column's decimals;
+        /// the minimum is rounded up so it is never shown below the real limit.
         /// </summary>
-        public string GetRangeAsString(int decimals)
+        public string GetRangeAsString(int rowIndex)
         {
-            return "[" + DecimalNumberInputBox<float>.FormatValue(MinValue, decimals, false) + " - " +
-                DecimalNumberInputBox<float>.FormatValue(MaxValue, decimals, true) + "]";
+            return "[" + DecimalNumberInputBox<float>.FormatValue(MinValue, Decimals, false) + " - " +
+                DecimalNumberInputBox<float>.FormatValue(MaxValue, Decimals, true) + "]";
         }
 
         public override object Clone()

@@ -34,11 +34,13 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
 
         /// <summary>
         /// Replaces the placeholder "Description". The label wraps at 560 pixels, the OK button moves
-        /// below it and the form sizes itself around both.
+        /// below it and the form sizes itself around both. The label is sized to its wrapped text
+        /// here, as Mono's automatic size leaves the wrapped lines out of the height.
         /// </summary>
         internal void SetDescription(string description)
         {
             lblConnectionDescription.Text = description;
+            lblConnectionDescription.Size = lblConnectionDescription.GetPreferredSize(new System.Drawing.Size(lblConnectionDescription.MaximumSize.Width, 0));
             btnOK.Top = lblConnectionDescription.Bottom + 16;
         }
 
@@ -50,7 +52,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
             // 
             // lblConnectionDescription
             // 
-            this.lblConnectionDescription.AutoSize = true;
+            this.lblConnectionDescription.AutoSize = false;
             this.lblConnectionDescription.Location = new System.Drawing.Point(16, 16);
             this.lblConnectionDescription.MaximumSize = new System.Drawing.Size(560, 0);
             this.lblConnectionDescription.Name = "lblConnectionDescription";

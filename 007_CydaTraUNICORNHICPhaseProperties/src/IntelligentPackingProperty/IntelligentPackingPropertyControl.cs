@@ -312,6 +312,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
                 // value decides the custom radio button.
                 radCustomPackingSettings.Checked = PropertyData.CustomPackingSettings;
                 chkEnableFlowConditioning.Checked = PropertyData.EnableFlowConditioning;
+                // The slurry recipe is computed from this box in UpdateColumnParameters.
+                txtSlurryConcentration.Value = PropertyData.SlurryConcentration;
                 // Runs before the packing fields are filled, so any defaults it writes into
                 // PropertyData reach the text boxes below.
                 UpdateColumnParameters(radGEApprovedPacking.Checked);
@@ -329,8 +331,6 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
                 txtFlowConditioningFlowRate.Value = PropertyData.FlowConditioningFlowRate;
                 txtFlowConditioningTime.Value = PropertyData.FlowConditioningTime;
                 chkEnableFlowConditioning.Checked = PropertyData.EnableFlowConditioning;
-
-                txtSlurryConcentration.Value = PropertyData.SlurryConcentration;
 
                 CheckIfColumnIsValid();
 
