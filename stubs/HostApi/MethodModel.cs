@@ -69,6 +69,8 @@ namespace CydaTra.UNICORN.API.StandIn
         /// <summary>Name in the method (blocks: source block, "_(index)", and the phase's extension).</summary>
         public string Name;
         public int Index;
+        /// <summary>Where in its block an instruction runs (0: in order).</summary>
+        public float Breakpoint;
         /// <summary>Variables the item is bound to, as the handler named them.</summary>
         public string[] BoundVariables = new string[0];
         public readonly List<MethodItem> Children = new List<MethodItem>();
@@ -96,9 +98,9 @@ namespace CydaTra.UNICORN.API.StandIn
             Insert(target, sortOrder, new MethodItem { IsBlock = true, File = file, Source = block, Name = name, Index = index, BoundVariables = boundVariables ?? new string[0] });
         }
 
-        internal void AddInstruction(string file, string block, string instruction, string target, int sortOrder, int index, string[] boundVariables)
+        internal void AddInstruction(string file, string block, string instruction, string target, int sortOrder, int index, float breakpoint, string[] boundVariables)
         {
-            Insert(target, sortOrder, new MethodItem { File = file, Source = block, Instruction = instruction, Name = block + " #" + instruction, Index = index, BoundVariables = boundVariables ?? new string[0] });
+            Insert(target, sortOrder, new MethodItem { File = file, Source = block, Instruction = instruction, Name = block + " #" + instruction, Index = index, Breakpoint = breakpoint, BoundVariables = boundVariables ?? new string[0] });
         }
 
         private void Insert(string target, int sortOrder, MethodItem item)
@@ -131,6 +133,7 @@ namespace CydaTra.UNICORN.API.StandIn
                 if (i.IsBlock) text.Append(indent).Append("Block ").Append(i.Name).Append("  [").Append(i.File).Append('/').Append(i.Source).Append(']');
                 else text.Append(indent).Append("Instruction ").Append(i.Instruction).Append(" of ").Append(i.File).Append('/').Append(i.Source);
                 if (!i.IsBlock && i.Index > 0) text.Append(" (step ").Append(i.Index).Append(')');
+                if (i.Breakpoint > 0) text.Append(" at ").Append(i.Breakpoint.ToString(CultureInfo.InvariantCulture));
                 if (i.BoundVariables.Length > 0) text.Append("  uses: ").Append(string.Join(", ", i.BoundVariables));
                 text.AppendLine();
                 WriteItems(text, i.Children, indent + "  ");

@@ -156,16 +156,23 @@ namespace CydaTra.UNICORN.API.PhaseAPI
         }
 
         /// <summary>Imports instruction number instruction of a block in an instruction file at
-        /// sortOrder in target; index (when > 0) is the index of the step it belongs to.</summary>
-        public void ImportInstruction(string file, string block, int instruction, string target, int sortOrder, float index = 0, params string[] boundVariables)
+        /// sortOrder in target, at a breakpoint (when > 0) of the block's length.</summary>
+        public void ImportInstruction(string file, string block, int instruction, string target, int sortOrder, float breakpoint = 0, params string[] boundVariables)
         {
             string number = instruction.ToString(CultureInfo.InvariantCulture);
-            Enqueue((m, p) => p.AddInstruction(file, block, number, target, sortOrder, (int)index, boundVariables));
+            Enqueue((m, p) => p.AddInstruction(file, block, number, target, sortOrder, 0, breakpoint, boundVariables));
         }
 
-        public void ImportInstruction(string file, string block, string instructionName, string target, int sortOrder, float index = 0, params string[] boundVariables)
+        /// <summary>As above; index (when > 0) is the index of the step the instruction belongs to.</summary>
+        public void ImportInstruction(string file, string block, int instruction, string target, int sortOrder, int index, params string[] boundVariables)
         {
-            Enqueue((m, p) => p.AddInstruction(file, block, instructionName, target, sortOrder, (int)index, boundVariables));
+            string number = instruction.ToString(CultureInfo.InvariantCulture);
+            Enqueue((m, p) => p.AddInstruction(file, block, number, target, sortOrder, index, 0, boundVariables));
+        }
+
+        public void ImportInstruction(string file, string block, string instructionName, string target, int sortOrder, float breakpoint = 0, params string[] boundVariables)
+        {
+            Enqueue((m, p) => p.AddInstruction(file, block, instructionName, target, sortOrder, 0, breakpoint, boundVariables));
         }
 
         /// <summary>Sets a variable's value (and readable text) in the method.</summary>

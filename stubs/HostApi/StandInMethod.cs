@@ -219,6 +219,7 @@ namespace CydaTra.UNICORN.API.StandIn
                 e.SetAttribute("source", i.Source);
                 if (!i.IsBlock) e.SetAttribute("instruction", i.Instruction);
                 e.SetAttribute("index", i.Index.ToString(CultureInfo.InvariantCulture));
+                e.SetAttribute("at", i.Breakpoint.ToString("R", CultureInfo.InvariantCulture));
                 e.SetAttribute("variables", string.Join("|", i.BoundVariables));
                 WriteItems(e, i.Children);
             }
@@ -238,6 +239,7 @@ namespace CydaTra.UNICORN.API.StandIn
                     Source = e.GetAttribute("source"),
                     Instruction = e.GetAttribute("instruction"),
                     Index = int.Parse(e.GetAttribute("index"), CultureInfo.InvariantCulture),
+                    Breakpoint = float.Parse(e.GetAttribute("at"), CultureInfo.InvariantCulture),
                     BoundVariables = e.GetAttribute("variables").Length == 0 ? new string[0] : e.GetAttribute("variables").Split('|'),
                 };
                 ReadItems(e, i.Children);

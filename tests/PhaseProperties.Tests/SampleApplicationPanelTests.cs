@@ -98,9 +98,8 @@ public class SampleApplicationPanelTests
             {
                 string text = loaded.Method.ToText();
                 Assert.Contains("Block Direct sample injection  [SampleApplicationBlocks/Direct sample injection]", text);
-                Assert.Contains("    Instruction 3 of SampleApplicationBlocks/Finalize sample injection - reduced flow rate" + System.Environment.NewLine, text);
+                Assert.Contains("    Instruction 3 of SampleApplicationBlocks/Finalize sample injection - reduced flow rate at 3" + System.Environment.NewLine, text);
                 Assert.Contains("Variable Sample volume = 5", text);
-                Assert.Contains("Variable Finalize injection volume = 3", text);
                 Assert.Equal(3f, Value(loaded.Sample, "txtFinalizeVolume"));
             }
         }

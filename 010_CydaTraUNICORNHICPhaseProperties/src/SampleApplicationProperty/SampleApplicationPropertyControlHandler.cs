@@ -1204,10 +1204,11 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty
                     {
                         ImportBlock(SampleFile, BlockNameForChaseSample);
                         instructionIndexInPhaseBlock++;
+                        // The finalization volume is passed straight into instruction variant 3
+                        // and is not written as a variable default.
                         ImportInstruction(SampleFile, BlockNameForChaseSampleReducedFlowRate, 3, BlockNameForChaseSample,
-                            1);
-                        UpdateVariableDefaultValue(VariableFinalizationVolume, finalizationVolume,
-                            finalizationVolume.ToString());
+                            1,
+                            finalizationVolume);
                     }
 
                     // Stop flow
