@@ -5,6 +5,7 @@ using CydaTra.UNICORN.API;
 using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The CIP column panel driven as the example host drives it, on the stand-in system of
 /// StandInSystem.xml (base unit CV, ion exchange column of 0.962 ml, 0.7 cm diameter, flow 1 ml/min,
@@ -20,9 +21,9 @@ public class CIPColumnPanelTests
         return form;
     }
 
-    static DataGridView Grid(Control panel) { return HostFixture.Find<DataGridView>(panel, "dgvCipSteps"); }
+    static DataGridView Grid(Control panel) { return Find<DataGridView>(panel, "dgvCipSteps"); }
 
-    static void Click(Control panel, string button) { HostFixture.Find<Button>(panel, button).PerformClick(); }
+    static void Click(Control panel, string button) { Find<Button>(panel, button).PerformClick(); }
 
     /// <summary>Edits a new phase, saves and loads the method, and binds a new panel to the loaded
     /// phase; check gets the method text and the new panel's grid.</summary>

@@ -4,6 +4,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The CIP system panel driven as the example host drives it, on the stand-in system of
 /// StandInSystem.xml (inlets A1-A7, B1-B7, S1-S7, column positions By-pass and 1-5, outlets Frac, W1,
@@ -18,8 +19,6 @@ public class CIPSystemPanelTests
         form.Show();
         return form;
     }
-
-    static T Find<T>(Control panel, string name) where T : Control { return HostFixture.Find<T>(panel, name); }
 
     /// <summary>Clicks a list item as a user does (the item toggles, then the list reacts).</summary>
     static void Click(Control panel, string list, string item)

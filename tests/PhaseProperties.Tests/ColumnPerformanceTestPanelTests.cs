@@ -5,6 +5,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The column performance test panel driven as the example host drives it, on the stand-in
 /// system of StandInSystem.xml (a loop valve, sample inlets S1-S7, base unit CV, column 0.962 ml of
@@ -19,10 +20,6 @@ public class ColumnPerformanceTestPanelTests
         form.Show();
         return form;
     }
-
-    static T Find<T>(Control panel, string name) where T : Control { return HostFixture.Find<T>(panel, name); }
-
-    static MimeraFloatInputBox Box(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name); }
 
     /// <summary>Edits a new phase (boxes validated on leaving), saves and loads the method, and binds
     /// a new panel to the loaded phase; check gets the method text and the new panel.</summary>

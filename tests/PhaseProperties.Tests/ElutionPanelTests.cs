@@ -5,6 +5,7 @@ using CydaTra.UNICORN.HIC.PhaseProperties.ElutionProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The elution panel driven as the example host drives it, on the stand-in system of
 /// StandInSystem.xml (a small system with fraction collector 1, base unit CV, column 0.962 ml).</summary>
@@ -21,10 +22,6 @@ public class ElutionPanelTests
         form.Show();
         return form;
     }
-
-    static T Find<T>(Control panel, string name) where T : Control { return HostFixture.Find<T>(panel, name); }
-
-    static MimeraFloatInputBox Box(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name); }
 
     [Fact]
     public void IsocraticElutionWithFillIsSavedAndShownAgain()

@@ -5,6 +5,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The equilibration panel driven as the example host drives it, on the stand-in system of
 /// StandInSystem.xml (inlets A1-A7 and B1-B7, base unit CV, column 0.962 ml of 0.7 cm diameter,
@@ -21,10 +22,6 @@ public class EquilibrationPanelTests
         form.Show();
         return form;
     }
-
-    static T Find<T>(Control panel, string name) where T : Control { return HostFixture.Find<T>(panel, name); }
-
-    static MimeraFloatInputBox Box(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name); }
 
     /// <summary>A new phase edited as a user would (boxes validated on leaving), the method saved
     /// and loaded, and a new panel bound to the loaded phase; check gets the method text.</summary>

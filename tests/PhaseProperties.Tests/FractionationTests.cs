@@ -10,6 +10,7 @@ using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.WashProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The example host's method of a sample application phase followed by a wash phase, on
 /// the stand-in system of StandInSystem.xml (fraction collector 1, outlet valve, loop valve, system
@@ -55,7 +56,6 @@ sealed class SampleAndWash : IDisposable
 
     public void Dispose() { form.Dispose(); }
 
-    public static T Find<T>(Control control, string name) where T : Control { return HostFixture.Find<T>(control, name); }
     public static void Set(Control control, string name, float value) { Find<MimeraFloatInputBox>(control, name).FloatValue = value; }
     public static void Set(Control control, string name, bool value) { Find<CheckBox>(control, name).Checked = value; }
     public static void Choose(Control control, string name) { Find<RadioButton>(control, name).Checked = true; }
@@ -84,8 +84,6 @@ sealed class SampleAndWash : IDisposable
 /// panels embed them, and the fractionation state one phase hands to the next.</summary>
 public class FractionationTests
 {
-    static T Find<T>(Control control, string name) where T : Control { return SampleAndWash.Find<T>(control, name); }
-
     /// <summary>Every property of the data, nested settings included, as one line.</summary>
     static string Describe(object data)
     {

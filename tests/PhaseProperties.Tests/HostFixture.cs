@@ -2,6 +2,7 @@ using System.IO;
 using System.Windows.Forms;
 using CydaTra.UNICORN.API.PhaseAPI;
 using CydaTra.UNICORN.API.StandIn;
+using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
 
 // The panel tests show forms and dialogs, found through Application.OpenForms, on one X display:
@@ -36,4 +37,6 @@ static class HostFixture
     }
 
     public static T Find<T>(Control panel, string name) where T : Control { return (T)panel.Controls.Find(name, true)[0]; }
+
+    public static MimeraFloatInputBox Box(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name); }
 }

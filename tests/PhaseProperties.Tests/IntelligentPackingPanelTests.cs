@@ -5,6 +5,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The intelligent packing panel driven as the example host drives it. StandInSystem.xml
 /// has a column the phase can't pack (the first) and one it can: 5 cm diameter hardware of 300 mm
@@ -28,10 +29,6 @@ public class IntelligentPackingPanelTests
         form.Show();
         return form;
     }
-
-    static T Find<T>(Control panel, string name) where T : Control { return HostFixture.Find<T>(panel, name); }
-
-    static MimeraFloatInputBox Box(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name); }
 
     /// <summary>Clicks the panel's button and closes the dialog it opens with OK, as a user would;
     /// returns the dialog (null when none opened).</summary>

@@ -3,6 +3,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.ManualLoopFillProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The manual loop fill panel driven as the example host drives it, on the stand-in
 /// system of StandInSystem.xml (loop valve present, sample inlets S1-S7).</summary>
@@ -16,8 +17,6 @@ public class ManualLoopFillPanelTests
         form.Show();
         return form;
     }
-
-    static T Find<T>(Control panel, string name) where T : Control { return HostFixture.Find<T>(panel, name); }
 
     [Fact]
     public void LoopsFilledCompletelyAreSavedAndShownAgain()

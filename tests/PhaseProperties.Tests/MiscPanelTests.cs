@@ -3,6 +3,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty;
 using Xunit;
+using static HostFixture;
 
 public class MiscPanelTests
 {
@@ -17,10 +18,10 @@ public class MiscPanelTests
             Assert.NotNull(phase.Settings);
             Assert.Empty(phase.Items);
 
-            HostFixture.Find<CheckBox>(panel, "chkMessage").Checked = true;
-            HostFixture.Find<TextBox>(panel, "txtMessage").Text = " Change the buffer ";
-            HostFixture.Find<CheckBox>(panel, "chkTimer").Checked = true;
-            HostFixture.Find<MimeraFloatInputBox>(panel, "txtTimerPauseTime").FloatValue = 2.5f;
+            Find<CheckBox>(panel, "chkMessage").Checked = true;
+            Find<TextBox>(panel, "txtMessage").Text = " Change the buffer ";
+            Find<CheckBox>(panel, "chkTimer").Checked = true;
+            Find<MimeraFloatInputBox>(panel, "txtTimerPauseTime").FloatValue = 2.5f;
             loaded = HostFixture.SaveAndLoad(method);
         }
 
@@ -29,11 +30,11 @@ public class MiscPanelTests
         Assert.Equal(2.5f, loaded.FindVariable("Timer").Value);
         using (var panel = HostFixture.Bind<MiscPropertyControl>(loaded, loaded.Phases[0]))
         {
-            Assert.True(HostFixture.Find<CheckBox>(panel, "chkMessage").Checked);
-            Assert.Equal(" Change the buffer ", HostFixture.Find<TextBox>(panel, "txtMessage").Text);
-            Assert.True(HostFixture.Find<CheckBox>(panel, "chkTimer").Checked);
-            Assert.Equal(2.5f, HostFixture.Find<MimeraFloatInputBox>(panel, "txtTimerPauseTime").FloatValue);
-            Assert.False(HostFixture.Find<CheckBox>(panel, "chkSetMark").Checked);
+            Assert.True(Find<CheckBox>(panel, "chkMessage").Checked);
+            Assert.Equal(" Change the buffer ", Find<TextBox>(panel, "txtMessage").Text);
+            Assert.True(Find<CheckBox>(panel, "chkTimer").Checked);
+            Assert.Equal(2.5f, Find<MimeraFloatInputBox>(panel, "txtTimerPauseTime").FloatValue);
+            Assert.False(Find<CheckBox>(panel, "chkSetMark").Checked);
         }
         Assert.Empty(loaded.Errors);
     }

@@ -4,6 +4,7 @@ using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The misc steps that MiscPanelTests leaves out: new chromatogram, mark, delay volume and
 /// the pause after a message, in the order the phase runs them.</summary>
@@ -15,15 +16,15 @@ public class MiscStepsPanelTests
         var method = new StandInMethod(SystemData.Load());
         using (var panel = HostFixture.Bind<MiscPropertyControl>(method, method.AddPhase("Miscellaneous")))
         {
-            HostFixture.Find<CheckBox>(panel, "chkNewChromatogram").Checked = true;
-            HostFixture.Find<TextBox>(panel, "txtNewChromatogram").Text = "Second run";
-            HostFixture.Find<CheckBox>(panel, "chkSetMark").Checked = true;
-            HostFixture.Find<TextBox>(panel, "txtSetMark").Text = "Start";
-            HostFixture.Find<CheckBox>(panel, "chkDelayVolume").Checked = true;
-            HostFixture.Find<MimeraFloatInputBox>(panel, "txtDelayVolume").FloatValue = 1.5f;
-            HostFixture.Find<CheckBox>(panel, "chkMessage").Checked = true;
-            HostFixture.Find<TextBox>(panel, "txtMessage").Text = "Change the buffer";
-            HostFixture.Find<CheckBox>(panel, "chkPauseAfterMessage").Checked = true;
+            Find<CheckBox>(panel, "chkNewChromatogram").Checked = true;
+            Find<TextBox>(panel, "txtNewChromatogram").Text = "Second run";
+            Find<CheckBox>(panel, "chkSetMark").Checked = true;
+            Find<TextBox>(panel, "txtSetMark").Text = "Start";
+            Find<CheckBox>(panel, "chkDelayVolume").Checked = true;
+            Find<MimeraFloatInputBox>(panel, "txtDelayVolume").FloatValue = 1.5f;
+            Find<CheckBox>(panel, "chkMessage").Checked = true;
+            Find<TextBox>(panel, "txtMessage").Text = "Change the buffer";
+            Find<CheckBox>(panel, "chkPauseAfterMessage").Checked = true;
             method = HostFixture.SaveAndLoad(method);
         }
         string n = Environment.NewLine;
@@ -34,10 +35,10 @@ public class MiscStepsPanelTests
         Assert.Equal(1.5f, method.FindVariable("Method delay").Value);
         using (var panel = HostFixture.Bind<MiscPropertyControl>(method, method.Phases[0]))
         {
-            Assert.Equal("Second run", HostFixture.Find<TextBox>(panel, "txtNewChromatogram").Text);
-            Assert.Equal("Start", HostFixture.Find<TextBox>(panel, "txtSetMark").Text);
-            Assert.Equal(1.5f, HostFixture.Find<MimeraFloatInputBox>(panel, "txtDelayVolume").FloatValue);
-            Assert.True(HostFixture.Find<CheckBox>(panel, "chkPauseAfterMessage").Checked);
+            Assert.Equal("Second run", Find<TextBox>(panel, "txtNewChromatogram").Text);
+            Assert.Equal("Start", Find<TextBox>(panel, "txtSetMark").Text);
+            Assert.Equal(1.5f, Find<MimeraFloatInputBox>(panel, "txtDelayVolume").FloatValue);
+            Assert.True(Find<CheckBox>(panel, "chkPauseAfterMessage").Checked);
         }
         Assert.Empty(method.Errors);
     }

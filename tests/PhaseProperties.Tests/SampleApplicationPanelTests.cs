@@ -1,12 +1,12 @@
 using System.Windows.Forms;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The sample application panel as the example host holds it, before a wash phase
 /// (SampleAndWash: loop valve present, system flow up to 25 ml/min, a low flow system).</summary>
 public class SampleApplicationPanelTests
 {
-    static T Find<T>(Control panel, string name) where T : Control { return SampleAndWash.Find<T>(panel, name); }
     static float Value(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name).FloatValue; }
 
     [Fact]

@@ -1,12 +1,12 @@
 using System.Windows.Forms;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
 using Xunit;
+using static HostFixture;
 
 /// <summary>The wash panel as the example host holds it, after a sample application phase
 /// (SampleAndWash: inlets A1-A7 and B1-B7, base unit CV).</summary>
 public class WashPanelTests
 {
-    static T Find<T>(Control panel, string name) where T : Control { return SampleAndWash.Find<T>(panel, name); }
     static float Value(Control panel, string name) { return Find<MimeraFloatInputBox>(panel, name).FloatValue; }
 
     [Fact]
