@@ -110,8 +110,14 @@ namespace CydaTra.UNICORN.API.StandIn
             MethodVariable v = FindVariable(name);
             if (v == null) { SetVariable(phase, name, null, ""); v = FindVariable(name); }
             // The value stays volumetric; its readable text follows the new flow mode.
-            if (v.LinearFlow != linear && v.Value is float) v.Text = (linear ? GetLinearFlow((float)v.Value) : (float)v.Value).ToString(LocalNumberFormatInfo);
+            if (v.LinearFlow != linear && v.Value is float) v.Text = FlowText((float)v.Value, linear);
             v.LinearFlow = linear;
+        }
+
+        /// <summary>Readable text of a volumetric flow, in linear flow when linear.</summary>
+        private string FlowText(float flow, bool linear)
+        {
+            return (linear ? GetLinearFlow(flow) : flow).ToString(LocalNumberFormatInfo);
         }
 
         /// <summary>Sets the method's column (a host raises RaiseColumnListChanged after it).</summary>
@@ -177,7 +183,7 @@ namespace CydaTra.UNICORN.API.StandIn
                     VariableInfo info = v.Value is float ? system.FindVariable(null, v.Name, null) : null;
                     if (info == null || !info.HasRange || ((float)v.Value >= info.Min && (float)v.Value <= info.Max)) continue;
                     v.Value = Math.Min(Math.Max((float)v.Value, info.Min), info.Max);
-                    v.Text = (v.LinearFlow ? method.GetLinearFlow((float)v.Value) : (float)v.Value).ToString(method.LocalNumberFormatInfo);
+                    v.Text = method.FlowText((float)v.Value, v.LinearFlow);
                 }
             foreach (XmlElement e in root.SelectNodes("Phase"))
             {

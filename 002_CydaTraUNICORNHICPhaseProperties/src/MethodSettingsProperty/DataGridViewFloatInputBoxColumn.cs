@@ -28,8 +28,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty
         /// </summary>
         public string GetRangeAsString(int rowIndex)
         {
-            return "[" + DecimalNumberInputBox<float>.FormatValue(MinValue, Decimals, false) + " - " +
-                DecimalNumberInputBox<float>.FormatValue(MaxValue, Decimals, true) + "]";
+            return MimeraNumberInputBox<float, FloatInputBox>.RangeAsString(MinValue, MaxValue, Decimals);
         }
 
         public override object Clone()

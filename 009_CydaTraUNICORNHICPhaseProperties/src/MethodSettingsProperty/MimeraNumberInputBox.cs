@@ -125,8 +125,13 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty
         /// </summary>
         public string GetRangeAsString()
         {
-            return "[" + DecimalNumberInputBox<T>.FormatValue(MinValue, Decimals, false) + " - " +
-                DecimalNumberInputBox<T>.FormatValue(MaxValue, Decimals, true) + "]";
+            return RangeAsString(MinValue, MaxValue, Decimals);
+        }
+
+        internal static string RangeAsString(T min, T max, int decimals)
+        {
+            return "[" + DecimalNumberInputBox<T>.FormatValue(min, decimals, false) + " - " +
+                DecimalNumberInputBox<T>.FormatValue(max, decimals, true) + "]";
         }
 
         /// <summary>
