@@ -396,7 +396,8 @@ Public Class Form1
                 End SyncLock
             End While
         Catch ex As SystemException
-            MsgBox("Disconnected from the VID." + vbNewLine + ex.ToString(), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "VIDLogger connection lost")
+            ' Shown on the UI thread: under Mono a box on this thread hangs beside a dialog there.
+            Me.BeginInvoke(Sub() MsgBox("Disconnected from the VID." + vbNewLine + ex.ToString(), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "VIDLogger connection lost"))
         End Try
 
         ' Reached only after the read loop fails, which is how a disconnect from either side ends
@@ -649,6 +650,14 @@ Public Class Form1
 
 
     ''' <summary>
+    ''' Seconds from lasttime to t, both hhmmss.fff time values (93015.5 is 09:30:15.500).
+    ''' </summary>
+    Private Function deltaSeconds(t As Double, lasttime As Double) As Double
+        Dim toSeconds = Function(v As Double) Int(v / 10000) * 3600 + (Int(v / 100) Mod 100) * 60 + v Mod 100
+        Return toSeconds(t) - toSeconds(lasttime)
+    End Function
+
+    ''' <summary>
     ''' function that actually redraws (not necessary but placed in seperate function for the sake of readability)
     ''' </summary>
     ''' <remarks></remarks>
@@ -771,9 +780,9 @@ Public Class Form1
             If (Not m_deltaTime) Then
                 timestring = le.TimeString()
             Else
-                ' Difference of the two time values, zero-padded: for example 1.5 becomes
+                ' Seconds between the two hhmmss.fff times, zero-padded: for example 1.5 becomes
                 ' "0001.500000".
-                timestring = (le.time - lasttime).ToString("0000.000000")
+                timestring = deltaSeconds(le.time, lasttime).ToString("0000.000000")
                 lasttime = le.time
             End If
 

@@ -1,7 +1,8 @@
 ' Stand-in for the VID device, which can't be had here. It listens on a port on this machine's
 ' loopback (default 54321) and, when VIDLogger connects, sends every line of a tab-separated log
-' file (the layouts clsLogEntry.readTabbedString reads) as a version 1 wire record (the layout
-' clsLogEntry.readEntry reads). Then it waits until the logger disconnects.
+' file (the layouts clsLogEntry.readTabbedString reads, times as hhmmss.fff or hh:mm:ss.fff) as a
+' version 1 wire record (the layout clsLogEntry.readEntry reads). Then it waits until the logger
+' disconnects.
 ' Usage: VIDStandIn <logfile> [port]
 Imports System.Globalization
 Imports System.IO
@@ -49,7 +50,7 @@ Module Program
     Sub WriteRecord(bw As BinaryWriter, line As String)
         Dim a As String() = line.Split(ControlChars.Tab)
         If a.Length = 6 Then a = a.Skip(1).ToArray()
-        Dim time As Double = Double.Parse(a(0), CultureInfo.InvariantCulture)
+        Dim time As Double = Double.Parse(a(0).Replace(":", ""), CultureInfo.InvariantCulture)
         Dim level As Byte = CByte(a(1))
         Dim name As String = a(2)
         Dim moduleId As Integer = If(a.Length = 5, CInt(a(3)), 0)

@@ -165,4 +165,14 @@ Public Class FormJobTests
             Assert.EndsWith("vidlog#1.txt]", f.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeltaTimeCountsSecondsAcrossAMinute()
+        Using f = NewForm(SampleLines)
+            Dim delta = Function(t As Double, last As Double) CDbl(CallMember(f, "deltaSeconds", t, last))
+            Assert.Equal(1.25, delta(105959.75, 105958.5), 6)
+            Assert.Equal(0.5, delta(110000.25, 105959.75), 6)
+            Assert.Equal(0.75, delta(110001.0, 110000.25), 6)
+        End Using
+    End Sub
 End Class
