@@ -59,7 +59,8 @@ class HostForm : Form
         this.path = path;
         Text = "Phase host - " + Path.GetFileName(path);
         Size = new Size(1000, 800);
-        if (File.Exists(path)) method = StandInMethod.Load(path, system);
+        bool loaded = File.Exists(path);
+        if (loaded) method = StandInMethod.Load(path, system);
         else
         {
             method = new StandInMethod(system);
@@ -77,7 +78,8 @@ class HostForm : Form
         menu.Items.Add(new ToolStripMenuItem("&File", null, save, new ToolStripMenuItem("E&xit", null, (o, e) => Close())));
         menu.Items.Add(new ToolStripMenuItem("&Host events", null,
             new ToolStripMenuItem("Method &settings changed...", null, (o, e) => EditMethodSettings()),
-            new ToolStripMenuItem("Method c&onverted", null, (o, e) => Converted()),
+            // A host converts only a method it opened: offered for a method loaded from its file.
+            new ToolStripMenuItem("Method c&onverted", null, (o, e) => Converted()) { Enabled = loaded },
             columns));
         Controls.Add(tabs);
         Controls.Add(menu);
@@ -136,15 +138,17 @@ class HostForm : Form
         }
     }
 
-    /// <summary>Lets the user edit the method settings (base unit, variables, linear flow), then
-    /// raises "method settings changed" and refreshes every panel with the new method information.</summary>
+    /// <summary>Lets the user edit the method settings (base unit, BufferPro, variables, linear
+    /// flow), then raises "method settings changed" and refreshes every panel with the new method
+    /// information.</summary>
     void EditMethodSettings()
     {
-        using (var form = new Form { Text = "Method settings (base unit, variables)", Size = new Size(560, 400), StartPosition = FormStartPosition.CenterParent })
+        using (var form = new Form { Text = "Method settings (base unit, BufferPro, variables)", Size = new Size(560, 400), StartPosition = FormStartPosition.CenterParent })
         {
             var unit = new ComboBox { Dock = DockStyle.Top, DropDownStyle = ComboBoxStyle.DropDownList };
             unit.Items.AddRange(new object[] { "CV", "Volume", "Time" });
             unit.SelectedItem = StandInMethod.UnitName(method.BaseRetentionForMainBlock);
+            var bufferPro = new CheckBox { Text = "BufferPro", Dock = DockStyle.Top, Checked = method.BufferProStatus };
             var grid = new DataGridView { Dock = DockStyle.Fill, AllowUserToAddRows = false, RowHeadersVisible = false, AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill };
             grid.Columns.Add("Name", "Variable");
             grid.Columns[0].ReadOnly = true;
@@ -153,11 +157,12 @@ class HostForm : Form
             List<MethodVariable> variables = method.Variables.Where(v => v.Owner == method.MethodSettingsBlockName).ToList();
             foreach (MethodVariable v in variables) grid.Rows.Add(v.Name, v.Text, v.LinearFlow);
             var ok = new Button { Text = "OK", Dock = DockStyle.Bottom, DialogResult = DialogResult.OK };
-            form.Controls.AddRange(new Control[] { grid, unit, ok });
+            form.Controls.AddRange(new Control[] { grid, bufferPro, unit, ok });
             form.AcceptButton = ok;
             if (form.ShowDialog(this) != DialogResult.OK) return;
             grid.EndEdit();
             method.BaseRetentionForMainBlock = (RetentionTypeName)Enum.Parse(typeof(RetentionTypeName), (string)unit.SelectedItem);
+            method.BufferProStatus = bufferPro.Checked;
             foreach (DataGridViewRow row in grid.Rows)
             {
                 MethodVariable v = variables[row.Index];

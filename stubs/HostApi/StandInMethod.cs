@@ -120,8 +120,14 @@ namespace CydaTra.UNICORN.API.StandIn
             return (linear ? GetLinearFlow(flow) : flow).ToString(LocalNumberFormatInfo);
         }
 
-        /// <summary>Sets the method's column (a host raises RaiseColumnListChanged after it).</summary>
-        public void SetColumn(string columnTypeName) { ColumnTypeName = columnTypeName; }
+        /// <summary>Sets the method's column (a host raises RaiseColumnListChanged after it). Linear-flow
+        /// variables keep their volumetric value; their readable text follows the new column.</summary>
+        public void SetColumn(string columnTypeName)
+        {
+            ColumnTypeName = columnTypeName;
+            foreach (MethodVariable v in Variables)
+                if (v.LinearFlow && v.Value is float) v.Text = FlowText((float)v.Value, true);
+        }
 
         /// <summary>Saves every bound panel, then writes the method (phases with settings XML, body,
         /// published values; variables) to one file. The method is no longer new.</summary>
@@ -137,6 +143,7 @@ namespace CydaTra.UNICORN.API.StandIn
             root.SetAttribute("baseUnit", UnitName(BaseRetentionForMainBlock));
             root.SetAttribute("isCIP", IsCIP ? "true" : "false");
             root.SetAttribute("isHETP", IsHETP ? "true" : "false");
+            root.SetAttribute("bufferPro", BufferProStatus ? "true" : "false");
             foreach (MethodVariable v in Variables) v.Write(root);
             foreach (MethodPhase p in Phases)
             {
@@ -174,6 +181,7 @@ namespace CydaTra.UNICORN.API.StandIn
             method.BaseRetentionForMainBlock = (RetentionTypeName)Enum.Parse(typeof(RetentionTypeName), root.GetAttribute("baseUnit"));
             method.IsCIP = root.GetAttribute("isCIP") == "true";
             method.IsHETP = root.GetAttribute("isHETP") == "true";
+            method.BufferProStatus = root.GetAttribute("bufferPro") == "true";
             foreach (XmlElement v in root.SelectNodes("Variable")) method.Variables.Add(MethodVariable.Read(v));
             // A method of another system is converted to this one, as the host converts it: values
             // outside this system's ranges are moved to the nearest limit.

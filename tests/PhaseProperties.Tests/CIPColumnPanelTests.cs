@@ -43,6 +43,18 @@ public class CIPColumnPanelTests
     }
 
     [Fact]
+    public void BufferProImportsItsInstructionsBeforeAndAfterTheSteps()
+    {
+        var method = HostFixture.NewMethod();
+        method.BufferProStatus = true;
+        EditSaveAndReload(method, panel => { }, (text, grid) =>
+        {
+            int before = text.IndexOf("Instruction 3 of MethodSettingsBlocks/BufferPro"), after = text.IndexOf("Instruction 2 of MethodSettingsBlocks/BufferPro");
+            Assert.True(before >= 0 && before < text.IndexOf("InitPhase") && text.IndexOf("step_(1)") < after);
+        });
+    }
+
+    [Fact]
     public void EditedStepsAreSavedAndShownAgain()
     {
         EditSaveAndReload(HostFixture.NewMethod(), panel =>
