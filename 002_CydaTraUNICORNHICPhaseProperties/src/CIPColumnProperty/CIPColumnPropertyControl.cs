@@ -1035,7 +1035,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                         else
                         {
                             // phase properties has flow
-                            PropertyData.CIPColumnSteps[i].flowRate = CIPColumnHandler.PhaseAPI.GetLinearFlow(PropertyData.CIPColumnSteps[i].flowRate);
+                            PropertyData.CIPColumnSteps[i].flowRate = currentMethodSettingsLinearFlow
+                                ? CIPColumnHandler.PhaseAPI.GetLinearFlow(PropertyData.CIPColumnSteps[i].flowRate)
+                                : CIPColumnHandler.PhaseAPI.GetFlowFromLinearFlow(PropertyData.CIPColumnSteps[i].flowRate);
                             dgvCipSteps[8, i].Value = PropertyData.CIPColumnSteps[i].flowRate;
                         }
                     }
@@ -1115,8 +1117,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 
         /// <summary>
         /// Restores each flow rate cell to its value from before conversion, clamped to the current
-        /// column range. A value exactly equal to MinValue or MaxValue fails the strict first test
-        /// and falls into the matching clamp branch, which gives the same number.
+        /// column range. A value exactly equal to MinValue or MaxValue passes the inclusive first
+        /// test and is restored as it is.
         /// </summary>
         private void AdjustFlowRatesAfterConversion()
         {
@@ -1130,7 +1132,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                     // still has at least as many rows as the original settings.
                     if (originalSettings.CIPColumnSteps[row].flowRate.CompareTo(Convert.ToSingle(dgvCipSteps[ColumnIndexFlowRate, row].Value)) != 0)
                     {
-                        if (originalSettings.CIPColumnSteps[row].flowRate > dgvColumnFlowRate.MinValue && originalSettings.CIPColumnSteps[row].flowRate < dgvColumnFlowRate.MaxValue)
+                        if (originalSettings.CIPColumnSteps[row].flowRate >= dgvColumnFlowRate.MinValue && originalSettings.CIPColumnSteps[row].flowRate <= dgvColumnFlowRate.MaxValue)
                         {
                             dgvCipSteps[ColumnIndexFlowRate, row].Value = DecimalNumberInputBox<float>.FormatValue(originalSettings.CIPColumnSteps[row].flowRate, dgvColumnFlowRate.Decimals, true);
                         }
