@@ -256,7 +256,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 					if (data.CIPColumnSteps[i].fillSystem)
 					{
 						ImportInstruction(DefaultFile, "FillSystem", 1, PhasePropertyControlHandler.GetNameWithIndex(BlockNameForCIPColumnStep, blockIndex), blockInstructionIndex, blockIndex);
-						ImportInstruction(DefaultFile, "FillSystem", 2, PhasePropertyControlHandler.GetNameWithIndex(BlockNameForCIPColumnStep, blockIndex), blockInstructionIndex, blockIndex);
+						ImportInstruction(DefaultFile, "FillSystem", 2, PhasePropertyControlHandler.GetNameWithIndex(BlockNameForCIPColumnStep, blockIndex), blockInstructionIndex + 1, blockIndex);
 
 						SetParameterListValue(data.CIPColumnSteps[i].inletA, VariableWashInletAForColumnCIPStep, blockIndex);
 						SetParameterListValue(data.CIPColumnSteps[i].inletB, VariableWashInletBForColumnCIPStep, blockIndex);
