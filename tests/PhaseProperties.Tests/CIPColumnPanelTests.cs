@@ -179,6 +179,8 @@ public class CIPColumnPanelTests
             timer.Start();
             using (Show(method, method.Phases[0], out panel))
             {
+                // A step added since the load has no earlier flow to compare with.
+                Click(panel, "btnAddCIPStep");
                 method.RaiseMethodConverted();
                 Assert.Equal(10f, Convert.ToSingle(Grid(panel)[8, 0].Value));
             }

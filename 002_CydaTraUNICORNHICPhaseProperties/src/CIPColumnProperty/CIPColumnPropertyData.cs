@@ -145,7 +145,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                 unit = "cm/h";
             }
 
-            for (int i = 0; i < mCIPColumnSteps.Count; i++)
+            for (int i = 0; i < mCIPColumnSteps.Count && i < oldSettings.mCIPColumnSteps.Count; i++)
             {
                 if (mCIPColumnSteps[i].flowRate != oldSettings.mCIPColumnSteps[i].flowRate)
                     properties.Add(string.Format("\t{0} of step {1} changed from {2} {4} to {3} {4}",
