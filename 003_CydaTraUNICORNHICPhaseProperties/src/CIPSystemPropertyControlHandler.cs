@@ -806,7 +806,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             {
                 items[i].ColumnPosition = data.ColumnPosition[i];
             }
-            for (int i = data.ColumnPosition.Count; i < maxInlets; i++)
+            for (int i = data.ColumnPosition.Count; data.ColumnPosition.Count > 0 && i < maxInlets; i++)
             {
                 items[i].ColumnPosition = items[data.ColumnPosition.Count - 1].ColumnPosition;
             }
