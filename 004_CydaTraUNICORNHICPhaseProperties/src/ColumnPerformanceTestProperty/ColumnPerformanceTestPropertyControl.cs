@@ -1,6 +1,7 @@
 using System;
 using System.ComponentModel;
 using System.Drawing;
+using System.Globalization;
 using System.Windows.Forms;
 using CydaTra.UNICORN.API;
 using CydaTra.UNICORN.API.GUI.InputControls;
@@ -295,7 +296,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty
         {
             if (originalSettings.FlowRate != txtFlowRate.Value)
             {
-                if (originalSettings.FlowRate < txtFlowRate.MaxValue && originalSettings.FlowRate > txtFlowRate.MinValue)
+                if (originalSettings.FlowRate <= txtFlowRate.MaxValue && originalSettings.FlowRate >= txtFlowRate.MinValue)
                 {
                     this.txtFlowRate.Text = DecimalNumberInputBox<Single>.FormatValue(originalSettings.FlowRate, txtFlowRate.Decimals, true);
                 }
@@ -664,9 +665,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty
             PropertyData.ReversedFlow = chkReversedFlow.Checked;
 
             float floatNumber;
-            // Single.TryParse uses the current culture. This can differ from the method's number
-            // format used elsewhere.
-            if (Single.TryParse(txtFlowRate.Text, out floatNumber))
+            // The flow text is parsed with the method's number format, as elsewhere in this control.
+            if (Single.TryParse(txtFlowRate.Text, NumberStyles.Float, Handler.PhaseAPI.LocalNumberFormatInfo, out floatNumber))
             {
                 PropertyData.FlowRate = floatNumber;
             }
