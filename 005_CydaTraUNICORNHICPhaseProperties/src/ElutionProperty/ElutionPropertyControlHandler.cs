@@ -953,7 +953,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ElutionProperty
             {
                 // A single segment uses the basic blocks and variables. Two or more segments each
                 // get an indexed Gradient segment block. An empty list goes to the loop and
-                // imports no segment, but the finalize check below then fails on index -1.
+                // imports no segment, and the finalize check below then adds nothing.
                 if(propertyData.gradientSegments.Count == 1)
                 {
                     if(propertyData.gradientSegments[0].type.Equals(ListEntryStepGradient) ||
@@ -1038,7 +1038,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ElutionProperty
 
                 // Finalize gradient is added only when the last segment is linear; after a final
                 // step it is skipped even when requested.
-                if(propertyData.FinalizeGradient && propertyData.gradientSegments[propertyData.gradientSegments.Count-1].type.Equals(ListEntryLinearGradient))
+                if(propertyData.FinalizeGradient && propertyData.gradientSegments.Count > 0 && propertyData.gradientSegments[propertyData.gradientSegments.Count-1].type.Equals(ListEntryLinearGradient))
                 {
                     this.ImportBlock(GradientFile, BlockNameForGradientDelay, "");
                     instructionIndexInPhaseBlock++;
