@@ -485,9 +485,10 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
                 // The stored values are written after the refresh. They replace any defaults the
                 // refresh just applied.
                 txtMinPeakWidth.FloatValue = PeakFractionationSettingsData.MinPeakWidth;
-                // When the column type is "any", the stored default is shown as it is. Otherwise
-                // the column's own minimum peak width is used, clamped to the box's limits.
-                if (mCallback.Handler.PhaseAPI.ColumnTypeIsAny)
+                // When there is no callback or the column type is "any", the stored default is
+                // shown as it is. Otherwise the column's own minimum peak width is used, clamped
+                // to the box's limits.
+                if (mCallback == null || mCallback.Handler.PhaseAPI.ColumnTypeIsAny)
                 {
                     txtMinPeakWidthDefault.FloatValue = PeakFractionationSettingsData.MinPeakWidthDefault;
                 }
@@ -747,7 +748,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
         internal void UpdateDefaultMinPeakWidth(float newDefaultMinPeakWidth, bool isPeakFractionation)
         {
             // Update min peak width and set dirty flag is new value is different from old value.
-            if (PeakFractionationSettingsData.UseMinPeakWidthDefault && Math.Round(PeakFractionationSettingsData.MinPeakWidthDefault, txtMinPeakWidthDefault.Decimals) != Math.Round(newDefaultMinPeakWidth, txtMinPeakWidthDefault.Decimals))
+            if (PeakFractionationSettingsData.UseMinPeakWidthDefault && Math.Round(txtMinPeakWidthDefault.FloatValue, txtMinPeakWidthDefault.Decimals) != Math.Round(GetNewDefaultMinPeakWidhValue(newDefaultMinPeakWidth), txtMinPeakWidthDefault.Decimals))
             {
                 txtMinPeakWidthDefault.FloatValue = GetNewDefaultMinPeakWidhValue(newDefaultMinPeakWidth);
                 // The method is only marked as edited when the caller says this is peak
