@@ -272,11 +272,11 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
         private void AdjustFlowRateAfterConversion()
         {
             // After a conversion the box limits may be narrower. The old flow is put back when it
-            // is strictly inside them, and clamped to the nearer limit when it is outside.
+            // is within them, and clamped to the nearer limit when it is outside.
             if (originalSettings.FlowRate != txtFlowRate.Value)
             {
                 //Adjust flow to be within valid range after conversion
-                if (originalSettings.FlowRate < txtFlowRate.MaxValue && originalSettings.FlowRate > txtFlowRate.MinValue)
+                if (originalSettings.FlowRate <= txtFlowRate.MaxValue && originalSettings.FlowRate >= txtFlowRate.MinValue)
                 {
                     txtFlowRate.Text = DecimalNumberInputBox<float>.FormatValue(originalSettings.FlowRate, txtFlowRate.Decimals, true);
                 }
@@ -1671,7 +1671,10 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 }
                 cboEquilibrateUntilConditions.Items.Add("Conductivity less than");
                 cboEquilibrateUntilConditions.Items.Add("Conductivity less than followed by stable conductivity");
-                cboEquilibrateUntilConditions.Items.Add("Conductivity less than followed by stable pH");
+                if (hasPHSensor)
+                {
+                    cboEquilibrateUntilConditions.Items.Add("Conductivity less than followed by stable pH");
+                }
                 if (hasPHSensor)
                 {
                     cboEquilibrateUntilConditions.Items.Add("Stable pH");

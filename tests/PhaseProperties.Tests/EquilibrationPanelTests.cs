@@ -191,6 +191,20 @@ public class EquilibrationPanelTests
     }
 
     [Fact]
+    public void WithoutAPHSensorNoPHConditionIsOffered()
+    {
+        var system = SystemData.Load();
+        system.Instructions.Remove("Watch pH parameters");
+        var method = new StandInMethod(system);
+        EquilibrationPropertyControl panel;
+        using (Show(method, method.AddPhase("Equilibration"), out panel))
+        {
+            foreach (string condition in Find<ComboBox>(panel, "cboEquilibrateUntilConditions").Items)
+                Assert.DoesNotContain("pH", condition);
+        }
+    }
+
+    [Fact]
     public void OwnLinearFlowIsWrittenAsVolumetricFlowAndConvertedWhenTheMethodLeavesLinearFlow()
     {
         var method = NewMethod();
