@@ -607,7 +607,6 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
                         UpdateVariableDefaultValue(VariableDeltaBasePh, equilibrationSettings.PHFluctuation, equilibrationSettings.PHFluctuation.ToString());
                         UpdateVariableDefaultValue(VariableStableSignal, equilibrationSettings.StabilityTime, equilibrationSettings.StabilityTime.ToString());
-                        itemCount++;
                         break;
                     case ListEntryCondLessThan:
                         // This is the same layout as the greater-than case, using item 8 instead
