@@ -512,7 +512,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
             {
                 // The text boxes mark the phase dirty only when the text differs from the stored
                 // value, so leaving a box untouched does not dirty the phase.
-                if (!this.PropertyData.NewChromatogramText.Equals(this.txtNewChromatogram.Text))
+                if (!string.Equals(this.PropertyData.NewChromatogramText ?? "", this.txtNewChromatogram.Text))
                 {
                     IsDirty = true;
                 }
@@ -539,7 +539,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
             try
             {
                 // Marks the phase dirty only when the mark text differs from the stored value.
-                if (!this.PropertyData.SetMarkText.Equals(this.txtSetMark.Text))
+                if (!string.Equals(this.PropertyData.SetMarkText ?? "", this.txtSetMark.Text))
                 {
                     IsDirty = true;
                 }
@@ -566,7 +566,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
             try
             {
                 // Marks the phase dirty only when the message text differs from the stored value.
-                if (!this.PropertyData.MessageText.Equals(this.txtMessage.Text))
+                if (!string.Equals(this.PropertyData.MessageText ?? "", this.txtMessage.Text))
                 {
                     IsDirty = true;
                 }
