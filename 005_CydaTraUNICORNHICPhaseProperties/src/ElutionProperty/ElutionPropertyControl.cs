@@ -330,7 +330,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ElutionProperty
         {
             if (this.originalSettings.FlowRate != this.txtFlowRate.Value)
             {
-                if (this.originalSettings.FlowRate < this.txtFlowRate.MaxValue && this.originalSettings.FlowRate > this.txtFlowRate.MinValue)
+                if (this.originalSettings.FlowRate <= this.txtFlowRate.MaxValue && this.originalSettings.FlowRate >= this.txtFlowRate.MinValue)
                 {
                     this.txtFlowRate.Text = DecimalNumberInputBox<float>.FormatValue(this.originalSettings.FlowRate, this.txtFlowRate.Decimals, true);
                 }
