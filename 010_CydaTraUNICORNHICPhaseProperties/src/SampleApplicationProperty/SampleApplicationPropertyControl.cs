@@ -1090,16 +1090,15 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty {
 
 
 		/// <summary>
-		/// The original flow rate is restored when it lies strictly inside the current limits and
-		/// is clamped otherwise. A value exactly equal to a limit matches none of the branches and
-		/// is left as it is.
+		/// The original flow rate is restored when it lies within the current limits and is
+		/// clamped otherwise.
 		/// </summary>
 		private void AdjustFlowRateAfterConversion( )
 		{
 			if ( originalSettings.FlowRate != this.txtFlowRate.Value)
 			{
-				if  ( originalSettings.FlowRate < this.txtFlowRate.MaxValue &&
-					  originalSettings.FlowRate > this.txtFlowRate.MinValue )
+				if  ( originalSettings.FlowRate <= this.txtFlowRate.MaxValue &&
+					  originalSettings.FlowRate >= this.txtFlowRate.MinValue )
 				{
 					this.txtFlowRate.Text = DecimalNumberInputBox<float>.FormatValue( originalSettings.FlowRate, this.txtFlowRate.Decimals, true );
 				}
