@@ -316,9 +316,7 @@ public class WashPropertyControl : PhasePropertyControl, IWashPropertyControl, I
         {
             if (this.originalSettings.FlowRate != this.txtFlowRate.Value)
             {
-                // The bounds are strict. A value exactly equal to MinValue or MaxValue matches
-                // none of the three branches, so the text is left unchanged.
-                if (this.originalSettings.FlowRate < this.txtFlowRate.MaxValue && this.originalSettings.FlowRate > this.txtFlowRate.MinValue)
+                if (this.originalSettings.FlowRate <= this.txtFlowRate.MaxValue && this.originalSettings.FlowRate >= this.txtFlowRate.MinValue)
                 {
                     this.txtFlowRate.Text = DecimalNumberInputBox<float>.FormatValue(this.originalSettings.FlowRate, this.txtFlowRate.Decimals, true);
                 }
