@@ -187,7 +187,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                 {
                     var row = dgvCipSteps.Rows.Add();
 
-                    dgvCipSteps[0, row].Value = (row + 1).ToString();
+                    dgvCipSteps[ColumnIndexRowNumber, row].Value = (row + 1).ToString();
 
                     // A value outside the column range is replaced. The method variable's readable
                     // value is preferred when one exists; otherwise the value is clamped to the
@@ -1027,9 +1027,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                         {
                             Handler.SetLinearFlowForVariable("Flow rate for column maintenance step", rowIndex, true, currentMethodSettingsLinearFlow);
                             Handler.UpdateMethodWithQueuedActions();
-                            // Column 8 is the flow rate column, ColumnIndexFlowRate, written here
-                            // as a literal.
-                            dgvCipSteps[8, i].Value = CIPColumnHandler.GetMethodParameterReadableValue("Flow rate for column maintenance step", rowIndex, true);
+                            dgvCipSteps[ColumnIndexFlowRate, i].Value = CIPColumnHandler.GetMethodParameterReadableValue("Flow rate for column maintenance step", rowIndex, true);
                             IsDirty = true;
                         }
                         else
@@ -1038,7 +1036,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                             PropertyData.CIPColumnSteps[i].flowRate = currentMethodSettingsLinearFlow
                                 ? CIPColumnHandler.PhaseAPI.GetLinearFlow(PropertyData.CIPColumnSteps[i].flowRate)
                                 : CIPColumnHandler.PhaseAPI.GetFlowFromLinearFlow(PropertyData.CIPColumnSteps[i].flowRate);
-                            dgvCipSteps[8, i].Value = PropertyData.CIPColumnSteps[i].flowRate;
+                            dgvCipSteps[ColumnIndexFlowRate, i].Value = PropertyData.CIPColumnSteps[i].flowRate;
                         }
                     }
                 }
