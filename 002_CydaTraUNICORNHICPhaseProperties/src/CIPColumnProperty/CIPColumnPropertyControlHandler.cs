@@ -144,8 +144,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
         /// </summary>
         public void IncludedComponents()
 		{
-			var VMWithOption = false;
-			var VMWithite = false;
+			var hasFractionCollector = false;
+			var hasFractionCollector2 = false;
 			Components = PhaseAPI.GetComponentsForCurrentSystem();
 			// Components are matched by their exact display name. A component that is not found
 			// leaves its flag at the value it had before.
@@ -158,20 +158,20 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 
 				if (item.DisplayName.Equals("Fraction collector"))
 				{
-					VMWithOption = item.IsEnabled;
+					hasFractionCollector = item.IsEnabled;
 				}
 
 				if (item.DisplayName.Equals("Fraction collector 2 (F9-R)"))
 				{
-					VMWithite = item.IsEnabled;
+					hasFractionCollector2 = item.IsEnabled;
 				}
 			}
 
 			// The primary fraction collector counts only when the outlet valve is enabled as well.
-			hasFracPrimary = VMWithOption && hasOutletValve;
+			hasFracPrimary = hasFractionCollector && hasOutletValve;
 			// The secondary collector depends on the primary one. If the primary is false, the
 			// secondary is false, whatever its own component state.
-			hasFracSecondary = (hasFracPrimary && VMWithite);
+			hasFracSecondary = (hasFracPrimary && hasFractionCollector2);
 		}
 		/// <summary>
 		/// Builds the phase in this order: optional BufferPro, init phase, one block per step,
