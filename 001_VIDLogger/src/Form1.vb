@@ -375,7 +375,7 @@ Public Class Form1
                 ' through the Catch below.
                 le.readEntry(binReader)
 
-                ' township changed?
+                ' name changed?
                 RaiseEvent updateName(le.name)
 
                 ' The lock keeps the UI thread's Clear, DoRefresh and Save As from seeing the
