@@ -740,7 +740,7 @@ Public Class Form1
         Next
 
         For i = curscrolbarval To (colLogDisplayedEntries.Count - 1)
-            Dim modnamewidth As Single
+            Dim nextColumnX As Single
             Dim lineheight As Single
             Dim dateStr As String
 
@@ -748,7 +748,7 @@ Public Class Form1
 
             co = collogbrushes(le.loglevel)
 
-            modnamewidth = 0
+            nextColumnX = 0
             rectDate.X = 0
             rectDate.Width = Panel1.Width
             rectDate.Y = y
@@ -758,9 +758,9 @@ Public Class Form1
 
             If (Not le.DateString() Is Nothing) Then
                 If le.DateString().Length() > 0 Then
-                    rectDate.X = modnamewidth
+                    rectDate.X = nextColumnX
                     rectDate.Width = 70
-                    modnamewidth += rectDate.Width
+                    nextColumnX += rectDate.Width
 
                     dateStr = le.DateString()
 
@@ -771,11 +771,11 @@ Public Class Form1
 
 
             ' leave some space for the time
-            rectTime.X = modnamewidth
+            rectTime.X = nextColumnX
             rectTime.Width = 90
             rectTime.Y = y
             rectTime.Height = Panel1.Height
-            modnamewidth += rectTime.Width
+            nextColumnX += rectTime.Width
 
             If (Not m_deltaTime) Then
                 timestring = le.TimeString()
@@ -793,11 +793,11 @@ Public Class Form1
                 lineheight = sizeTime.Height
             End If
 
-            rectLogLevel.X = modnamewidth
+            rectLogLevel.X = nextColumnX
             rectLogLevel.Width = 20
             rectLogLevel.Y = y
             rectLogLevel.Height = Panel1.Height
-            modnamewidth += rectLogLevel.Width
+            nextColumnX += rectLogLevel.Width
 
             sizeLevelStr = gr.MeasureString(le.LogLevelString(), fnt, rectLogLevel.Width, fmt)
             If sizeLevelStr.Height > lineheight Then
@@ -805,24 +805,24 @@ Public Class Form1
             End If
 
             ' leave some space for the modulename
-            rectName.X = modnamewidth
+            rectName.X = nextColumnX
             rectName.Width = 200
             rectName.Y = y
             rectName.Height = Panel1.Height
-            modnamewidth += rectName.Width
+            nextColumnX += rectName.Width
 
             sizeName = gr.MeasureString(le.nameString(), fnt, rectName.Width, fmt)
             If sizeName.Height > lineheight Then
                 lineheight = sizeName.Height
             End If
 
-            rectModId.X = modnamewidth
+            rectModId.X = nextColumnX
             rectModId.Width = 50
             rectModId.Y = y
             rectModId.Height = Panel1.Height
 
             If le.version > 1 Then
-                modnamewidth += rectModId.Width
+                nextColumnX += rectModId.Width
 
                 sizeModId = gr.MeasureString("" & le.moduleId, fnt, rectModId.Width, fmt)
                 If sizeModId.Height > lineheight Then
@@ -830,11 +830,11 @@ Public Class Form1
                 End If
             End If
 
-            rectText.X = modnamewidth
-            rectText.Width = Panel1.Width - modnamewidth
+            rectText.X = nextColumnX
+            rectText.Width = Panel1.Width - nextColumnX
             rectText.Y = y
             rectText.Height = Panel1.Height
-            modnamewidth += rectText.Width
+            nextColumnX += rectText.Width
 
             sizeText = gr.MeasureString(le.MessageString(), fnt, rectText.Width, fmt)
             If sizeText.Height > lineheight Then
@@ -1358,8 +1358,8 @@ Public Class Form1
     ''' one row below the top, searching up one row above it, so the top row itself never matches.
     ''' No match leaves the view unchanged.
     ''' </summary>
-    Private Sub findFrm_Find1(s As String, dpwn As Boolean, matchcase As Boolean) Handles findFrm.Find
-        If dpwn = True Then
+    Private Sub findFrm_Find1(s As String, down As Boolean, matchcase As Boolean) Handles findFrm.Find
+        If down = True Then
             If Not (colLogDisplayedEntries.Count = 0) Then
                 For i = (VScrollBar1.Value + 1) To (colLogDisplayedEntries.Count - 1)
                     Dim le As clsLogEntry = colLogDisplayedEntries(i)
@@ -1547,8 +1547,8 @@ Public Class Form1
             End Select
         Next
 
-        For Each olle As clsLogEntry In allocdic.Values
-            olle.overrideColor = Color.OrangeRed
+        For Each openAllocation As clsLogEntry In allocdic.Values
+            openAllocation.overrideColor = Color.OrangeRed
         Next
         ' The rebuild repaints so the new override colours show. ShowLogItem resets backColor but
         ' leaves overrideColor alone.

@@ -1,8 +1,8 @@
 Public Class frmFind
-    Public Event Find(ByVal s As String, ByVal dpwn As Boolean, ByVal matchcase As Boolean)
+    Public Event Find(ByVal s As String, ByVal down As Boolean, ByVal matchcase As Boolean)
 
     Private Sub cmdFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind.Click
-        ' matchcase is always False; dpwn is True when Down is chosen, which is the default.
+        ' matchcase is always False; down is True when Down is chosen, which is the default.
         RaiseEvent Find(txtFindStr.Text, rdiDown.Checked, False)
     End Sub
 
