@@ -89,7 +89,7 @@ Public Class NameFilter
             le.backColor = m_backColor
             ' Without "all levels", only entries at level 0 or 1 get this filter's result. Higher
             ' levels are left to other filters.
-            If m_allLevels = False And le.loglevel > 1 Then
+            If m_allLevels = False And le.loglevel > clsLogEntry.eLogLevel.LOG_LEVEL_DEBUG Then
                 Return IFilter.FilterResult.INDIFFERENT
             End If
             Return m_filterResult

@@ -33,20 +33,20 @@ Public Class CommonFilterControl
             Dim i As Integer
             If chkInclude.Checked And chkExclude.Checked = False Then
                 If chkBoxForce.Checked Then
-                    i = 4
+                    i = IFilter.FilterResult.FORCE_INCLUDE
                 Else
-                    i = 1
+                    i = IFilter.FilterResult.INCLUDE
                 End If
             ElseIf chkInclude.Checked = False And chkExclude.Checked Then
                 If chkBoxForce.Checked Then
-                    i = 5
+                    i = IFilter.FilterResult.FORCE_EXCLUDE
                 Else
-                    i = 2
+                    i = IFilter.FilterResult.EXCLUDE
                 End If
             ElseIf chkInclude.Checked = False And chkExclude.Checked = False Then
-                i = 3
+                i = IFilter.FilterResult.INDIFFERENT
             Else    'Should not occur
-                i = 0
+                i = IFilter.FilterResult.INVALID
             End If
             Return i
         End Get
