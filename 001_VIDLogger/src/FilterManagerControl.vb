@@ -89,8 +89,7 @@ Public Class FilterManagerControl
         Next
         For Each filter As IFilter In ad
             m_colFilters.Remove(filter)
-            Dim c As System.Windows.Forms.Control = filter.getControl
-            Me.Controls.Remove(c)
+            Me.Controls.Remove(filter.getControl)
             Call UpdateLayout()
         Next
     End Sub

@@ -34,10 +34,8 @@ Public Class clsLogEntry
     ''' </summary>
     Public Sub readTabbedString(ByVal s As String)
         Dim a() As String
-        Dim i As Integer
         a = s.Split(vbTab)
-        i = a.Length
-        Select Case i
+        Select Case a.Length
             Case 6
                 version = 2
                 Dim b() As String = a(0).Split("/")

@@ -15,12 +15,10 @@ Public Class frmFilterManager
 
     Private Sub brnAddTextFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles brnAddTextFilter.Click
 
-        Dim newFilter As IFilter
-        newFilter = New TextFilter
         ' Maximum is set to the count before the add plus one, so it equals the new count; with 2
         ' filters, adding a third sets it to 3.
         VScrollBar1.Maximum = FilterManagerControl1.colFilters.Count + 1
-        FilterManagerControl1.AddFilter(newFilter)
+        FilterManagerControl1.AddFilter(New TextFilter)
     End Sub
 
     Private Sub btnAddName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddName.Click
