@@ -94,12 +94,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty {
         public const string BlockNameForColumnPosition = "Column position";
 
         /// <summary>
-        /// Block that loads the loop when using load loop for application of a sample (MIMERA-299)
+        /// Block that loads the loop when using load loop for application of a sample
         /// </summary>
         public const string BlockNameForLoadLoop = "Load loop (Column Performance Test)";
 
         /// <summary>
-        /// Block that is added after adding a sample (ready to connect, empty loop) (MIMERA-299)
+        /// Block that is added after adding a sample (ready to connect, empty loop)
         /// </summary>
         public const string BlockNameForAfterLoadLoop = "After load loop (Column Performance Test)";
 
@@ -286,7 +286,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty {
         /// repeated change events with the same value queue no updates.
         /// </summary>
         protected override void WhenMethodChangedImplementation(object sender, MethodChangedEventArgs e) {
-            // Update parameters for sample pump wash, KCA-833
+            // Update parameters for sample pump wash
             if (PhaseAPI.MethodHasVariable(VariablePressureControl)) {
                 // This assumes the readable value is not null, because Equals is called on it.
                 string pressureControlValue = PhaseAPI.GetMethodParameterReadableValue(VariablePressureControl);
@@ -386,7 +386,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty {
                 UpdateVariableDefaultValueFromValueText(VariableFlowDirection, ParameterValueColumnUpflow);
             }
 
-            // KCA-833(if manual loop filling is on, the user should start blue pump manually after mixing the sample
+            // If manual loop filling is on, the user should start blue pump manually after mixing the sample
 
             if (!data.ManualFilling) {
                 if (data.DirectInjection) {
@@ -438,7 +438,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty {
             } else {
                 ImportInstruction(DefaultFile, BlockNameForSystemFlow, 1, "", line, 0f, new[] { VariablePressureControl });
                 line++;
-                // KCA-1242(add special method variables with linear FlowRate)
+                // Adds the phase's own flow rate variable, in linear flow when the method uses it.
                 UpdateMethodWithQueuedActions();
                 // The new variable takes the same linear or volumetric mode as the method's main
                 // flow rate variable.

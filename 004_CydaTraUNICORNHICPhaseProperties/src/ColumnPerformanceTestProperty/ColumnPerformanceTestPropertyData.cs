@@ -66,7 +66,6 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty {
             mTestNote = String.Copy(string.Empty);
             mLoopPosition = String.Copy(string.Empty);
         }
-        // KCA-210(change to volume mode)
 
         /// <summary>
         /// Get and set the base unit used by the property
