@@ -141,15 +141,15 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
         protected override PhasePropertyControlSettings CreateDefaultSettings()
         {
 
-            float f1, f2;
-            int i;
+            float minFlow, maxFlow;
+            int decimals;
             // Only the maximum flow rate is used, to choose defaults for a small or large system.
             // Below 30 the volume is 10 ml per position and loop cleaning is 20 ml. Otherwise both
             // are 50 ml.
-            this.Handler.PhaseAPI.GetParameterRange("System flow", "Flow rate", out f1, out f2, out i);
+            this.Handler.PhaseAPI.GetParameterRange("System flow", "Flow rate", out minFlow, out maxFlow, out decimals);
             float defaultVolume;
             float defaultLoopVolume;
-            if (f2 < 30)
+            if (maxFlow < 30)
             {
                 defaultVolume = 10.0f;
                 defaultLoopVolume = 20.0f;
@@ -506,12 +506,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             // position, because all positions share one cleaning solution flowing through them.
             // Example: 3 A inlets plus 1 B inlet (4), 2 outlets and 1 column position at 10 ml
             // gives 4 × 10 = 40 ml, not 70 ml.
-            int countA = this.chklstInletA.CheckedItems.Count + this.chklstInletB.CheckedItems.Count;
-            int countB = this.chklstOutlet.CheckedItems.Count;
-            int countC = this.chklstColumnPosition.CheckedItems.Count;
+            int inletCount = this.chklstInletA.CheckedItems.Count + this.chklstInletB.CheckedItems.Count;
+            int outletCount = this.chklstOutlet.CheckedItems.Count;
+            int columnPositionCount = this.chklstColumnPosition.CheckedItems.Count;
 
-            int count = Math.Max(countA, countB);
-            count = Math.Max(count, countC);
+            int count = Math.Max(inletCount, outletCount);
+            count = Math.Max(count, columnPositionCount);
 
             vol += count * this.txtVolume.FloatValue;
 
