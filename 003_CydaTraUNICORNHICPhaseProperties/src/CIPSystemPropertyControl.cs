@@ -596,11 +596,11 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                 this.IgnoreEvents = true;
                 if (this.chklstInletA.CheckedIndices.Count == 1)
                 {
-                    this.chklstInletA.SetItemCheckState(Convert.ToInt32(this.chklstInletA.CheckedIndices[0]), CheckState.Indeterminate);
+                    this.chklstInletA.SetItemCheckState(this.chklstInletA.CheckedIndices[0], CheckState.Indeterminate);
                 }
                 if (this.chklstInletB.CheckedIndices.Count == 1)
                 {
-                    this.chklstInletB.SetItemCheckState(Convert.ToInt32(this.chklstInletB.CheckedIndices[0]), CheckState.Indeterminate);
+                    this.chklstInletB.SetItemCheckState(this.chklstInletB.CheckedIndices[0], CheckState.Indeterminate);
                 }
                 this.IgnoreEvents = false;
             } else
@@ -608,7 +608,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                 // set checked
                 for (int i = 0; i < this.chklstInletA.CheckedIndices.Count; i++)
                 {
-                    int index = Convert.ToInt32(this.chklstInletA.CheckedIndices[i]);
+                    int index = this.chklstInletA.CheckedIndices[i];
                     this.IgnoreEvents = true;
                     this.chklstInletA.SetItemCheckState(index, CheckState.Checked);
                     this.IgnoreEvents = false;
@@ -616,7 +616,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                 }
                 for (int i = 0; i < this.chklstInletB.CheckedIndices.Count; i++)
                 {
-                    int index = Convert.ToInt32(this.chklstInletB.CheckedIndices[i]);
+                    int index = this.chklstInletB.CheckedIndices[i];
                     this.IgnoreEvents = true;
                     this.chklstInletB.SetItemCheckState(index, CheckState.Checked);
                     this.IgnoreEvents = false;
@@ -641,14 +641,14 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             if (this.chklstOutlet.CheckedIndices.Count == 1)
             {
                 this.IgnoreEvents = true;
-                this.chklstOutlet.SetItemCheckState(Convert.ToInt32(this.chklstOutlet.CheckedIndices[0]), CheckState.Indeterminate);
+                this.chklstOutlet.SetItemCheckState(this.chklstOutlet.CheckedIndices[0], CheckState.Indeterminate);
                 this.IgnoreEvents = false;
             } else
             {
                 //set checked
                 for (int i = 0; i < this.chklstOutlet.CheckedIndices.Count; i++)
                 {
-                    int index = Convert.ToInt32(this.chklstOutlet.CheckedIndices[i]);
+                    int index = this.chklstOutlet.CheckedIndices[i];
                     this.IgnoreEvents = true;
                     this.chklstOutlet.SetItemCheckState(index, CheckState.Checked);
                     this.IgnoreEvents = false;
@@ -674,14 +674,14 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             if (this.chklstSampleInlet.CheckedIndices.Count == 1)
             {
                 this.IgnoreEvents = true;
-                this.chklstSampleInlet.SetItemCheckState(Convert.ToInt32(this.chklstSampleInlet.CheckedIndices[0]), CheckState.Indeterminate);
+                this.chklstSampleInlet.SetItemCheckState(this.chklstSampleInlet.CheckedIndices[0], CheckState.Indeterminate);
                 this.IgnoreEvents = false;
             } else
             {
                 //set checked
                 for (int i = 0; i < this.chklstSampleInlet.CheckedIndices.Count; i++)
                 {
-                    int index = Convert.ToInt32(this.chklstSampleInlet.CheckedIndices[i]);
+                    int index = this.chklstSampleInlet.CheckedIndices[i];
                     this.IgnoreEvents = true;
                     this.chklstSampleInlet.SetItemCheckState(index, CheckState.Checked);
                     this.IgnoreEvents = false;
@@ -702,14 +702,14 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             if (this.chklstColumnPosition.CheckedIndices.Count == 1)
             {
                 this.IgnoreEvents = true;
-                this.chklstColumnPosition.SetItemCheckState(Convert.ToInt32(this.chklstColumnPosition.CheckedIndices[0]), CheckState.Indeterminate);
+                this.chklstColumnPosition.SetItemCheckState(this.chklstColumnPosition.CheckedIndices[0], CheckState.Indeterminate);
                 this.IgnoreEvents = false;
             } else
             {
                 //set checked
                 for (int i = 0; i < this.chklstColumnPosition.CheckedIndices.Count; i++)
                 {
-                    int index = Convert.ToInt32(this.chklstColumnPosition.CheckedIndices[i]);
+                    int index = this.chklstColumnPosition.CheckedIndices[i];
                     this.IgnoreEvents = true;
                     this.chklstColumnPosition.SetItemCheckState(index, CheckState.Checked);
                     this.IgnoreEvents = false;
