@@ -982,9 +982,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
 
                 // Every flow path gets the same volume, set on the volume variable numbered to
                 // match.
-                string variableNameForVolume = VariableVolumeForFlowpath;
                 UpdateVariableDefaultValueWithSameVariableNameAsExisting(
-                     variableNameForVolume,
+                     VariableVolumeForFlowpath,
                      num,
                      data.Volume);
 
@@ -1088,9 +1087,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             {
                 PhaseAPI.gPII.LogInfo("", "Parent block is (" + PhaseAPI.GetParentBlockName() + "), pause time is (" + data.PauseTime + ")");
             }
-            // A pause time greater than 0 adds the timed pause instructions. PauseTime must be
-            // convertible to a number, or Convert.ToSingle throws.
-            if (Convert.ToSingle(data.PauseTime) > 0)
+            // A pause time greater than 0 adds the timed pause instructions.
+            if (data.PauseTime > 0)
             {
                 ImportInstruction(DefaultFile, BlockNameForMessagesAndPauses, 1, "", instructionBlockIndex);
                 instructionBlockIndex++;

@@ -224,7 +224,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 				instructionIndex = instructionIndex + 1;
 
 				// Add pause block if needed
-				if (Convert.ToSingle(data.CIPColumnSteps[i].pause) > 0)
+				if (data.CIPColumnSteps[i].pause > 0)
 				{
 					ImportBlock(DefaultFile, BlockNameForCIPColumnPause, blockIndex, "");
 					instructionIndex = instructionIndex + 1;

@@ -57,9 +57,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
         /// </summary>
         public object Clone()
         {
-            CIPColumnStep clone = (CIPColumnStep)this.MemberwiseClone();
-
-            return clone;
+            return this.MemberwiseClone();
         }
         #endregion Public methods
 
