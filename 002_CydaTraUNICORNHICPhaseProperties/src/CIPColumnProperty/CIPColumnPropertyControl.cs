@@ -198,15 +198,15 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                     }
                     else
                     {
-                        var dvGetMethodParameterReadableValue = CIPColumnHandler.GetMethodParameterReadableValue("Flow rate for column maintenance step", i + 1, true);
+                        var readableValue = CIPColumnHandler.GetMethodParameterReadableValue("Flow rate for column maintenance step", i + 1, true);
 
                         float validValue;
                         var valueWithinRange = true;
 
-                        if (!string.IsNullOrEmpty(dvGetMethodParameterReadableValue))
+                        if (!string.IsNullOrEmpty(readableValue))
                         {
                             //Get value out of previously defined variable.
-                            validValue = Convert.ToSingle(dvGetMethodParameterReadableValue);
+                            validValue = Convert.ToSingle(readableValue);
                         }
                         else if (PropertyData.CIPColumnSteps[i].flowRate > dgvColumnFlowRate.MaxValue)
                         {

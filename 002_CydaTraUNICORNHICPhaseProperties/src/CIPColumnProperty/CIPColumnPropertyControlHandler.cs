@@ -321,12 +321,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 		/// </summary>
 		internal StringCollection GetInletAlist()
 		{
-			var indexes = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableInletAForColumnCIPStep);
+			var valueTexts = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableInletAForColumnCIPStep);
 			var retlist = new StringCollection();
 
-			if (indexes != null)
+			if (valueTexts != null)
 			{
-				retlist.AddRange(indexes);
+				retlist.AddRange(valueTexts);
 			}
 
 			return retlist;
@@ -334,12 +334,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 
 		internal StringCollection GetInletBlist()
 		{
-			var indexes = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableInletBForColumnCIPStep);
+			var valueTexts = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableInletBForColumnCIPStep);
 			var retlist = new StringCollection();
 
-			if (indexes != null)
+			if (valueTexts != null)
 			{
-				retlist.AddRange(indexes);
+				retlist.AddRange(valueTexts);
 			}
 
 			return retlist;
@@ -352,12 +352,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 		/// </summary>
 		internal StringCollection GetOutletList()
 		{
-			var indexes = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableOutletForColumnCIPStep);
+			var valueTexts = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableOutletForColumnCIPStep);
 			var retlist = new StringCollection();
 
-			if (indexes != null)
+			if (valueTexts != null)
 			{
-				retlist.AddRange(indexes);
+				retlist.AddRange(valueTexts);
 
 				// Remove fraction collector from outlet chips
 				// Not supported for column maintenance in this way
@@ -374,12 +374,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 
 		internal StringCollection GetFlowDirections()
 		{
-			var indexes = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableFlowDirectionForColumnCIPStep);
+			var valueTexts = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, PhaseBlockName, VariableFlowDirectionForColumnCIPStep);
 			var retlist = new StringCollection();
 
-			if (indexes != null)
+			if (valueTexts != null)
 			{
-				retlist.AddRange(indexes);
+				retlist.AddRange(valueTexts);
 			}
 
 			return retlist;
