@@ -230,7 +230,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
         public const string ParameterFlowRate = "Flow rate";
 
         /// <summary>
-        /// Constant specifying the name of the parameter AcceptableFluUVctuation which is found in the system instructions "Watch parameters" with UV1 or UV2 promt
+        /// Constant specifying the name of the parameter AcceptableFluctuation (UV) which is found in the system instructions "Watch parameters" with UV1 or UV2 promt
         /// </summary>
         public const string ParameterDeltaBaseUV = "Accepted fluctuation (+/-)";
 
