@@ -762,11 +762,11 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             // The number of flow paths is the largest of: all selected inlets together, the column
             // positions, and the outlets. Example: 2 B inlets, 1 A inlet, 4 column positions and 1
             // outlet give 4 flow paths.
-            int maxInlets = (data.InletA.Count + data.InletB.Count);
-            maxInlets = Math.Max(maxInlets, data.ColumnPosition.Count);
-            maxInlets = Math.Max(maxInlets, data.Outlet.Count);
+            int flowPathCount = (data.InletA.Count + data.InletB.Count);
+            flowPathCount = Math.Max(flowPathCount, data.ColumnPosition.Count);
+            flowPathCount = Math.Max(flowPathCount, data.Outlet.Count);
 
-            CIPItem[] items = new CIPItem[maxInlets];
+            CIPItem[] items = new CIPItem[flowPathCount];
             // B inlets fill the first slots in reverse order. With InletB = [B1, B2], items[0]
             // gets B2 and items[1] gets B1.
             for (int i = 0; i < data.InletB.Count; i++)
@@ -792,7 +792,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             // index is the last slot that holds an inlet (A count + B count - 1). Slots after it
             // repeat that last inlet.
             index = data.InletB.Count + data.InletA.Count - 1;
-            for (int i = index + 1; i < maxInlets; i++)
+            for (int i = index + 1; i < flowPathCount; i++)
             {
                 // CIPItem is a struct, so this assignment copies the value. Column positions and
                 // outlets set later on one slot do not change the others.
@@ -806,7 +806,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             {
                 items[i].ColumnPosition = data.ColumnPosition[i];
             }
-            for (int i = data.ColumnPosition.Count; data.ColumnPosition.Count > 0 && i < maxInlets; i++)
+            for (int i = data.ColumnPosition.Count; data.ColumnPosition.Count > 0 && i < flowPathCount; i++)
             {
                 items[i].ColumnPosition = items[data.ColumnPosition.Count - 1].ColumnPosition;
             }
@@ -817,7 +817,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             {
                 items[i].Outlet = data.Outlet[i];
             }
-            for (int i = data.Outlet.Count; i < maxInlets; i++)
+            for (int i = data.Outlet.Count; i < flowPathCount; i++)
             {
                 items[i].Outlet = items[data.Outlet.Count - 1].Outlet;
             }
@@ -926,7 +926,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
 
             // Each flow path becomes a numbered "Flow path" block, numbered from 1. Its inner
             // instructions are placed by innerBlockIndex, which starts again at 1 in every block.
-            for (int i = 0; i < maxInlets; i++)
+            for (int i = 0; i < flowPathCount; i++)
             {
                 int num = i + 1;
 

@@ -444,9 +444,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
             // for the method variable. The readable string below still carries the value as the
             // user entered it.
             var flowRate = Control.UseLinearFlow ? PhaseAPI.GetFlowFromLinearFlow(equilibrationSettings.FlowRate) : equilibrationSettings.FlowRate;
-            // itemCount is the position of the next top-level instruction in the phase. It stays 0
+            // instructionIndex is the position of the next top-level instruction in the phase. It stays 0
             // when BufferPro is active because no inlet instructions are added then.
-            var itemCount = 0;
+            var instructionIndex = 0;
             // With BufferPro active, no inlet instructions are imported at all.
             if (!PhaseAPI.BufferProStatus)
             {
@@ -469,22 +469,22 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 }
                 // The two inlet instructions occupy positions 0 and 1, so the next instruction
                 // starts at position 2.
-                itemCount = 2;
+                instructionIndex = 2;
             }
             if (equilibrationSettings.UseSameFlowRate)
             {
                 // Binding both flow rate and pressure control keeps this phase in step with the
                 // method-wide settings. Example: without BufferPro this goes to position 2 and
-                // itemCount becomes 3.
-                ImportInstruction(MethodFile, BlockNameForFlowRate, 1, "", itemCount, 0f, new[] { VariableFlowRate, VariablePressureControl });
-                itemCount++;
+                // instructionIndex becomes 3.
+                ImportInstruction(MethodFile, BlockNameForFlowRate, 1, "", instructionIndex, 0f, new[] { VariableFlowRate, VariablePressureControl });
+                instructionIndex++;
             }
             else
             {
                 // Only pressure control is bound here. The flow rate comes from the phase's own
                 // Equilibration flow variable.
-                ImportInstruction(DefaultFile, BlockNameForEqFlow, 1, "", itemCount, 0f, new[] { VariablePressureControl });
-                itemCount++;
+                ImportInstruction(DefaultFile, BlockNameForEqFlow, 1, "", instructionIndex, 0f, new[] { VariablePressureControl });
+                instructionIndex++;
                 // Queued imports are applied first so the Equilibration flow variable exists
                 // before its linear flow setting is changed.
                 UpdateMethodWithQueuedActions();
@@ -504,19 +504,19 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 { 
                         // The post-increment places the instruction at the current position and
                         // then advances the counter for the next one.
-                        ImportInstruction(DefaultFile, BlockNameForGradient, 3, "", itemCount++, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForFillSystem, 4, "", itemCount++, 0f, null);    
+                        ImportInstruction(DefaultFile, BlockNameForGradient, 3, "", instructionIndex++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForFillSystem, 4, "", instructionIndex++, 0f, null);    
                 }
                 if (equilibrationSettings.WashInletA)
                 {
                         // The A-inlet wash is a gradient item 2 followed by the same fill item.
-                        ImportInstruction(DefaultFile, BlockNameForGradient, 2, "", itemCount++, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForFillSystem, 4, "", itemCount++, 0f, null);        
+                        ImportInstruction(DefaultFile, BlockNameForGradient, 2, "", instructionIndex++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForFillSystem, 4, "", instructionIndex++, 0f, null);        
                 }
             }
             // The main equilibration gradient is always added after any inlet washes. Its target
             // comes from Percent B (Equilibration).
-            ImportInstruction(DefaultFile, BlockNameForGradient, 1, "", itemCount++, 0f, null);   
+            ImportInstruction(DefaultFile, BlockNameForGradient, 1, "", instructionIndex++, 0f, null);   
             UpdateVariableDefaultValue(VariablePercentB, equilibrationSettings.PercB, equilibrationSettings.PercB.ToString());
             if (equilibrationSettings.Fill)
             {
@@ -527,25 +527,25 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 // fill block. All other systems get the standard fill item.
                 if (PhaseAPI.BufferProStatus && UpperLimit > LimitDifferenceBetweenHighAndLowFlowSystem)
                 {
-                    ImportInstruction(DefaultFile, BlockNameForFillSystemBufferPro, 1, "", itemCount++, 0f, null);
+                    ImportInstruction(DefaultFile, BlockNameForFillSystemBufferPro, 1, "", instructionIndex++, 0f, null);
                 }
                 else
                 { 
-                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 1, "", itemCount++, 0f, null);
+                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 1, "", instructionIndex++, 0f, null);
                 }
                 if (!equilibrationSettings.ReEquilibrate)
                 {
                     // ImportBlock takes no position argument, yet the counter is still advanced.
                     // This keeps later top-level positions aligned with the added block.
                     ImportBlock(DefaultFile, BlockNameForHoldUntilUV, "", 0f, null);
-                    itemCount++;
+                    instructionIndex++;
                     // When not re-equilibrating, fill item 2 follows the UV hold block.
-                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 2, "", itemCount++, 0f, null);
+                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 2, "", instructionIndex++, 0f, null);
                     // hasUVSecond is set only by IncludedComponents. It stays false unless that
                     // method has run and found the second UV monitor enabled.
                     if (hasUVSecond)
                     {
-                        ImportInstruction(DefaultFile, BlockNameForFillSystem, 3, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForFillSystem, 3, "", instructionIndex++, 0f, null);
                     }
                 }
             }
@@ -556,7 +556,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 // The Equilibrate block runs for the volume set in Equilibration volume.
                 ImportBlock(DefaultFile, BlockNameForEquilibrate, "", 0f, null);
                 UpdateVariableDefaultValue(VariableEquilibrationVolume, equilibrationSettings.FixedEquilibrationVolume, equilibrationSettings.FixedEquilibrationVolume.ToString());
-                itemCount++;
+                instructionIndex++;
                 
             }
             else
@@ -564,7 +564,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 // The conditional block is the container for the delay block and the watch items
                 // that are nested into it below.
                 ImportBlock(DefaultFile, BlockNameForConditional, "", 0f, null);
-                itemCount++;
+                instructionIndex++;
                 // The third argument nests the delay block inside the conditional block rather
                 // than placing it at the top level.
                 ImportBlock(DefaultFile, VariableDelayBeforeEquilibrationWatch, BlockNameForConditional, 0f, null);
@@ -579,7 +579,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 7, BlockNameForConditional, 2, 0f, null);
                         // Item 9 is placed at the top level of the phase, at the running counter
                         // position.
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", instructionIndex++, 0f, null);
                         // The single threshold value from the settings feeds the greater-than
                         // variable here and the less-than variable in the less-than cases.
                         UpdateVariableDefaultValue(VariableCondGreaterThan, equilibrationSettings.ConductivityTreshold, equilibrationSettings.ConductivityTreshold.ToString());
@@ -589,7 +589,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         // The stable-signal variants import a whole prepared block into the
                         // conditional block instead of single items.
                         ImportBlock(DefaultFile, BlockNameForConditional3, BlockNameForConditional, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableCondGreaterThan, equilibrationSettings.ConductivityTreshold, equilibrationSettings.ConductivityTreshold.ToString());
                         UpdateVariableDefaultValue(VariableDeltaBaseCond, equilibrationSettings.ConductivityFluctuation, equilibrationSettings.ConductivityFluctuation.ToString());
                         UpdateVariableDefaultValue(VariableStableSignal, equilibrationSettings.StabilityTime, equilibrationSettings.StabilityTime.ToString());
@@ -598,10 +598,10 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         break;
                     case ListEntryCondGreaterThanFollowedByStablepH:
                         ImportBlock(DefaultFile, BlockNameForConditional2, BlockNameForConditional, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", instructionIndex++, 0f, null);
                         // The variants that end with stable pH also add item 3 at the top level,
                         // after item 9.
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableCondGreaterThan, equilibrationSettings.ConductivityTreshold, equilibrationSettings.ConductivityTreshold.ToString());
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
@@ -612,13 +612,13 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         // This is the same layout as the greater-than case, using item 8 instead
                         // of item 7.
                         ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 8, BlockNameForConditional, 2, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableCondLessThan, equilibrationSettings.ConductivityTreshold, equilibrationSettings.ConductivityTreshold.ToString());
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
                         break;
                     case ListEntryCondLessThanFollowedByStableCond:
                         ImportBlock(DefaultFile, BlockNameForConditional5, BlockNameForConditional, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableDeltaBaseCond, equilibrationSettings.ConductivityFluctuation, equilibrationSettings.ConductivityFluctuation.ToString());
                         UpdateVariableDefaultValue(VariableCondLessThan, equilibrationSettings.ConductivityTreshold, equilibrationSettings.ConductivityTreshold.ToString());
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
@@ -627,8 +627,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         break;
                     case ListEntryCondLessThanFollowedByStablepH:
                         ImportBlock(DefaultFile, BlockNameForConditional4, BlockNameForConditional, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", itemCount++, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 9, "", instructionIndex++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableCondLessThan, equilibrationSettings.ConductivityTreshold, equilibrationSettings.ConductivityTreshold.ToString());
                         UpdateVariableDefaultValue(VariableStableSignal, equilibrationSettings.StabilityTime, equilibrationSettings.StabilityTime.ToString());
                         UpdateVariableDefaultValue(VariableDeltaBasePh, equilibrationSettings.PHFluctuation, equilibrationSettings.PHFluctuation.ToString());
@@ -640,7 +640,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         // block, followed by item 3 at the top level.
                         ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 1, BlockNameForConditional, 2, 0f, null);
                         ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 2, BlockNameForConditional, 3, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableStableSignal, equilibrationSettings.StabilityTime, equilibrationSettings.StabilityTime.ToString());
                         UpdateVariableDefaultValue(VariableDeltaBasePh, equilibrationSettings.PHFluctuation, equilibrationSettings.PHFluctuation.ToString());
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
@@ -649,7 +649,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                         // Stable UV uses the same layout with items 4, 5 and 6.
                         ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 4, BlockNameForConditional, 2, 0f, null);
                         ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 5, BlockNameForConditional, 3, 0f, null);
-                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 6, "", itemCount++, 0f, null);
+                        ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 6, "", instructionIndex++, 0f, null);
                         UpdateVariableDefaultValue(VariableMaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume, equilibrationSettings.MaxEquilibrationVolume.ToString());
                         UpdateVariableDefaultValue(VariableStableSignal, equilibrationSettings.StabilityTime, equilibrationSettings.StabilityTime.ToString());
                         UpdateVariableDefaultValue(VariableDeltaBaseUV, equilibrationSettings.UVFluctuation, equilibrationSettings.UVFluctuation.ToString());
@@ -660,10 +660,10 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
             // enabled) is added again after equilibration.
             if (!equilibrationSettings.ReEquilibrate)
             {
-                ImportInstruction(DefaultFile, BlockNameForFillSystem, 2, "", itemCount++, 0f, null);
+                ImportInstruction(DefaultFile, BlockNameForFillSystem, 2, "", instructionIndex++, 0f, null);
                 if (hasUVSecond)
                 { 
-                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 3, "", itemCount++, 0f, null);
+                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 3, "", instructionIndex++, 0f, null);
                 }
             }
             // Applies every queued import and variable update so the phase is complete when this

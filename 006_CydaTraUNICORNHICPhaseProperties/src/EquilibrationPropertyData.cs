@@ -435,10 +435,10 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
             // The unit label follows this instance's linear-flow flag, not the old settings' flag.
             // If the flag changed between the two versions, the old value is printed with the new
             // unit.
-            string flow = "ml/min";
+            string unit = "ml/min";
             if (this.mPropertyDataUsesLinearFlowRate)
             {
-                flow = "cm/h";
+                unit = "cm/h";
             }
 
             // Returns an empty list, never null, when nothing tracked has changed, so callers can
@@ -452,7 +452,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 // Placeholder {3} is used twice, so both values carry the same unit, for example
                 // "\tFlow rate changed from 1 ml/min to 2 ml/min". The leading tab indents the
                 // entry under a heading the caller is expected to supply.
-                description.Add(string.Format("\t{0} changed from {1} {3} to {2} {3}", "Flow rate", oldSettings.FlowRate, this.mFlowRate, flow));
+                description.Add(string.Format("\t{0} changed from {1} {3} to {2} {3}", "Flow rate", oldSettings.FlowRate, this.mFlowRate, unit));
             }
 
             return description;
