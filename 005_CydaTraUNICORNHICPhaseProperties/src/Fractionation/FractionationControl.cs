@@ -668,7 +668,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
 				// in both modes survives the switch. Fixed volume and peak exists only for frac,
 				// and Fixed outlet only for the outlet valve. A type missing from the new list
 				// falls back to fixed volume.
-				string oldFraxType = cboFractionationType.Text;
+				string oldFractionationType = cboFractionationType.Text;
 
 				if (radCollectInFrac.Checked)
 				{
@@ -686,9 +686,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
 					cboFractionationType.Items.Add(_FIXED_VOL_FRACTIONATION);
 					cboFractionationType.Items.Add(_PEAK_FRACTIONATION);
 					cboFractionationType.Items.Add(_FIXED_VOL_PEAK_FRACTIONATION);
-					if (cboFractionationType.Items.Contains(oldFraxType))
+					if (cboFractionationType.Items.Contains(oldFractionationType))
 					{
-						cboFractionationType.Text = oldFraxType;
+						cboFractionationType.Text = oldFractionationType;
 					}
 					else
 					{
@@ -703,9 +703,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
 					cboFractionationType.Items.Add(_FIXED_VOL_FRACTIONATION);
 					cboFractionationType.Items.Add(_PEAK_FRACTIONATION);
 					cboFractionationType.Items.Add(_FIXED_OUTLET);
-					if (cboFractionationType.Items.Contains(oldFraxType))
+					if (cboFractionationType.Items.Contains(oldFractionationType))
 					{
-						cboFractionationType.Text = oldFraxType;
+						cboFractionationType.Text = oldFractionationType;
 					}
 					else
 					{
@@ -756,8 +756,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
 			// Ongoing option goes stale.
 			if (radCollectInFrac.Checked || radCollectInOutletValve.Checked || radCollectContinue.Checked)
 			{
-				bool pval = !chkIncludeFractionationStop.Checked;
-				mCallback.Handler.PhaseAPI.SetPhaseValue(mCallback.Handler.PhaseBlockName, "FractionationThroughPhase", pval);
+				mCallback.Handler.PhaseAPI.SetPhaseValue(mCallback.Handler.PhaseBlockName, "FractionationThroughPhase", !chkIncludeFractionationStop.Checked);
 			}
 			else
 			{

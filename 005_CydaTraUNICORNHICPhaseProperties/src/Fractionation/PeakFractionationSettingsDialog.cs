@@ -494,7 +494,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
                 }
                 else
                 {
-                    txtMinPeakWidthDefault.FloatValue = GetNewDefaultMinPeakWidhValue(mCallback.Handler.PhaseAPI.ColumnTypeMinPeakWidth);
+                    txtMinPeakWidthDefault.FloatValue = GetNewDefaultMinPeakWidthValue(mCallback.Handler.PhaseAPI.ColumnTypeMinPeakWidth);
                 }
 
                 // Both radio buttons are set explicitly so they agree with the stored flag either
@@ -523,7 +523,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
         /// </summary>
         /// <param name="newValue">newValue</param>
         /// <returns>newValueChecked Outdata</returns>
-        private float GetNewDefaultMinPeakWidhValue(float newValue)
+        private float GetNewDefaultMinPeakWidthValue(float newValue)
         {
             // The value is clamped into the box's MinValue..MaxValue. For example, with limits 0.1
             // to 10, an input of 0.05 becomes 0.1 and 12 becomes 10. A value already in range is
@@ -748,9 +748,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
         internal void UpdateDefaultMinPeakWidth(float newDefaultMinPeakWidth, bool isPeakFractionation)
         {
             // Update min peak width and set dirty flag is new value is different from old value.
-            if (PeakFractionationSettingsData.UseMinPeakWidthDefault && Math.Round(txtMinPeakWidthDefault.FloatValue, txtMinPeakWidthDefault.Decimals) != Math.Round(GetNewDefaultMinPeakWidhValue(newDefaultMinPeakWidth), txtMinPeakWidthDefault.Decimals))
+            if (PeakFractionationSettingsData.UseMinPeakWidthDefault && Math.Round(txtMinPeakWidthDefault.FloatValue, txtMinPeakWidthDefault.Decimals) != Math.Round(GetNewDefaultMinPeakWidthValue(newDefaultMinPeakWidth), txtMinPeakWidthDefault.Decimals))
             {
-                txtMinPeakWidthDefault.FloatValue = GetNewDefaultMinPeakWidhValue(newDefaultMinPeakWidth);
+                txtMinPeakWidthDefault.FloatValue = GetNewDefaultMinPeakWidthValue(newDefaultMinPeakWidth);
                 // The method is only marked as edited when the caller says this is peak
                 // fractionation. The shown value is updated either way.
                 if (isPeakFractionation)
