@@ -753,8 +753,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.ColumnPerformanceTestProperty
                 float variableValue = txtFlowRate.FloatValue;
                 if (UseLinearFlow)
                 {
-                    var flow = this.Handler.PhaseAPI.GetFlowFromLinearFlow(variableValue);
-                    variableValue = flow;
+                    variableValue = this.Handler.PhaseAPI.GetFlowFromLinearFlow(variableValue);
                 }
 
                 if (ColumnPerformanceHandler.HasVariable("Flow rate (Column Performance Test)"))
