@@ -533,9 +533,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
 
                 // Volume limits are fixed here rather than read from a method parameter range,
                 // unlike %B and incubation time.
-                dgvColumnVolume.MaxValue = 100000;
-                dgvColumnVolume.MinValue = 0;
-                dgvColumnVolume.Decimals = 2;
+                dgvColumnVolume.MaxValue = CIPColumnPropertyControlHandler.LimitMaxValueForEndBlock;
+                dgvColumnVolume.MinValue = CIPColumnPropertyControlHandler.LimitMinValueForEndBlock;
+                dgvColumnVolume.Decimals = CIPColumnPropertyControlHandler.NoOfDecimalsForEndBlock;
 
                 // these are buffer library or user defined inlet/outlets
                 var inlets = CIPColumnHandler.GetInletAlist();
@@ -579,7 +579,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
                     ((DataGridViewComboBoxColumn)dgvCipSteps.Columns[ColumnIndexOutlet]).Items.Add(outlet);
                 }
 
-                dgvColumnSolutionNote.MaxInputLength = 100; // This is the longest allowed 
+                dgvColumnSolutionNote.MaxInputLength = CIPColumnPropertyControlHandler.MaxNumberOfCharsInMessage; // This is the longest allowed 
                 dgvColumnSolutionNote.HeaderText = "CIP Solution Note";
             }
             catch (Exception exception)
@@ -684,18 +684,18 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPColumnProperty
         }
 
         /// <summary>
-        /// When there are more than nine rows the panel is made wider, presumably to make room for
-        /// the vertical scrollbar.
+        /// When there are more than nine rows the panel is made wider to make room for the vertical
+        /// scrollbar.
         /// </summary>
         private void AdjustTableWidth()
         {
-            if (dgvCipSteps.RowCount > 9)
+            if (dgvCipSteps.RowCount > CIPColumnPropertyControlHandler.NumberOfRowsVisibleInTable)
             {
-                pnlDataGridView.Width = 892;
+                pnlDataGridView.Width = CIPColumnPropertyControlHandler.WidthOfCIPTablePanel + CIPColumnPropertyControlHandler.WidthOfScrollBar;
             }
             else
             {
-                pnlDataGridView.Width = 875;
+                pnlDataGridView.Width = CIPColumnPropertyControlHandler.WidthOfCIPTablePanel;
             }
         }
 
