@@ -149,7 +149,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             this.Handler.PhaseAPI.GetParameterRange("System flow", "Flow rate", out minFlow, out maxFlow, out decimals);
             float defaultVolume;
             float defaultLoopVolume;
-            if (maxFlow < 30)
+            if (maxFlow < CIPSystemPropertyControlHandler.LimitDifferenceBetweenHighAndLowFlowSystem)
             {
                 defaultVolume = 10.0f;
                 defaultLoopVolume = 20.0f;
@@ -405,12 +405,12 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                 this.Handler.PhaseAPI.GetParameterRange("System flow", "Flow rate", out min, out max, out numOfDec);
                 // The Q inlet volume in the caption uses the same 30 threshold as the volume sum:
                 // 80 ml for small systems and 160 ml otherwise.
-                if (max < 30)
+                if (max < CIPSystemPropertyControlHandler.LimitDifferenceBetweenHighAndLowFlowSystem)
                 {
-                    this.chkQInlets.Text = String.Format("Q inlets (1-4), {0} ml", 80.0f);
+                    this.chkQInlets.Text = String.Format("Q inlets (1-4), {0} ml", CIPSystemPropertyControlHandler.QinletWashVolumeMDL);
                 } else
                 {
-                    this.chkQInlets.Text = String.Format("Q inlets (1-4), {0} ml", 160.0f);
+                    this.chkQInlets.Text = String.Format("Q inlets (1-4), {0} ml", CIPSystemPropertyControlHandler.QinletWashVolumeMDH);
                 }
                 // Each list is cleared before filling, so calling this method again does not
                 // duplicate positions. The item texts are also the values saved to the method.
@@ -439,14 +439,14 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                 this.lblFlowRateRange.Text = this.txtFlowRate.GetRangeAsString();
 
                 //Set the range for volume per position
-                this.txtVolume.MinValue = 0;
-                this.txtVolume.MaxValue = 999999;
+                this.txtVolume.MinValue = CIPSystemPropertyControlHandler.LimitMinValueForEndBlock;
+                this.txtVolume.MaxValue = CIPSystemPropertyControlHandler.LimitMaxValueForEndBlock;
                 this.lblVolumeRange.Text = this.txtVolume.GetRangeAsString();
 
 
                 //Set the range for loop cleaning volume
-                this.txtVolumeForSampleLoop.MinValue = 0;
-                this.txtVolumeForSampleLoop.MaxValue = 999999;
+                this.txtVolumeForSampleLoop.MinValue = CIPSystemPropertyControlHandler.LimitMinValueForEndBlock;
+                this.txtVolumeForSampleLoop.MaxValue = CIPSystemPropertyControlHandler.LimitMaxValueForEndBlock;
 
 
                 // The pause range comes from the system "Pause" instruction.
@@ -455,7 +455,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
 
                 this.pnlInjectionValveSettings.Enabled = this.chkSampleLoop.Checked;
 
-                this.txtComment.MaxLength = 500;
+                this.txtComment.MaxLength = CIPSystemPropertyControlHandler.MaxNumberOfCharsInMessage;
 
                 // Optional parts are enabled only when the strategy or system supports them.
                 // UpdateControlProperties relies on these Enabled states for new methods.
@@ -488,17 +488,17 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                 // This uses the same threshold of 30 on the maximum system flow as the Q inlets
                 // caption and the defaults. If the caption and this sum use different limits, the
                 // label and the estimate disagree.
-                if (max < 30)
+                if (max < CIPSystemPropertyControlHandler.LimitDifferenceBetweenHighAndLowFlowSystem)
                 {
-                    vol += 80;
+                    vol += CIPSystemPropertyControlHandler.QinletWashVolumeMDL;
                 } else
                 {
-                    vol += 160;
+                    vol += CIPSystemPropertyControlHandler.QinletWashVolumeMDH;
                 }
             }
 
             //add volume from sample inlets
-            vol += this.chklstSampleInlet.CheckedItems.Count * 60;
+            vol += this.chklstSampleInlet.CheckedItems.Count * CIPSystemPropertyControlHandler.DefaultSamplePumpWashVolume;
 
 
             // Inlets A and B are counted together, while outlets and column positions are counted
@@ -519,7 +519,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
             if (this.chkSampleLoop.Checked)
             {
                 //add volume for sample valve (volume for loop cleaning)
-                vol += 5;
+                vol += CIPSystemPropertyControlHandler.CIPSampleValveVolume;
 
                 // Update volume for number of loops
                 if (CIPSystemHandler.hasLoopValve)
@@ -547,7 +547,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.CIPSystemProperty
                     {
                         vol += this.txtVolumeForSampleLoop.FloatValue;
                     }
-                    vol += 5;
+                    vol += CIPSystemPropertyControlHandler.CIPLoopByPassWashVolume;
                 } else
                 {
                     // Without the loop valve, the loop count is ignored and the loop cleaning
