@@ -73,13 +73,13 @@ class HostForm : Form
         var save = new ToolStripMenuItem("&Save", null, (o, e) => Save()) { ShortcutKeys = Keys.Control | Keys.S };
         var columns = new ToolStripMenuItem("&Column changed");
         foreach (string column in system.Columns.Select(c => c.Type.Name).Concat(new[] { system.AnyColumnName }))
-            columns.DropDownItems.Add(column, null, (o, e) => ChangeColumn(((ToolStripItem)o).Text));
+            columns.DropDownItems.Add(column, null, (o, e) => ChangeColumn(column));
         var menu = new MenuStrip();
         menu.Items.Add(new ToolStripMenuItem("&File", null, save, new ToolStripMenuItem("E&xit", null, (o, e) => Close())));
         menu.Items.Add(new ToolStripMenuItem("&Host events", null,
             new ToolStripMenuItem("Method &settings changed...", null, (o, e) => EditMethodSettings()),
             // A host converts only a method it opened: offered for a method loaded from its file.
-            new ToolStripMenuItem("Method c&onverted", null, (o, e) => Converted()) { Enabled = loaded },
+            new ToolStripMenuItem("Method c&onverted", null, (o, e) => RaiseMethodConverted()) { Enabled = loaded },
             columns));
         Controls.Add(tabs);
         Controls.Add(menu);
@@ -186,7 +186,7 @@ class HostForm : Form
 
     /// <summary>Raises "method converted" (the method now runs on this host's system) and shows
     /// the change lists the phases wrote.</summary>
-    void Converted()
+    void RaiseMethodConverted()
     {
         int before = method.ConvertChanges.Count;
         method.RaiseMethodConverted();

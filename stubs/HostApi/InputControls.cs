@@ -139,7 +139,7 @@ namespace CydaTra.UNICORN.API.GUI.InputControls
     {
         public float FloatValue { get { return Value; } set { Value = value; } }
         /// <summary>The flow mode a flow box was last limited in (SetFlowFieldLimits).</summary>
-        internal bool? LinearFlow;
+        internal bool? LimitedInLinearFlow;
     }
 
     /// <summary>An input box for a whole number.</summary>

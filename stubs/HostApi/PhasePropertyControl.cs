@@ -176,9 +176,9 @@ namespace CydaTra.UNICORN.API.PhaseAPI
             if (inputBox != null) inputBox.SetLimits(min, max, decimals);
             // A flow the box showed in the other flow mode is converted to this one.
             FloatInputBox flowBox = inputBox as FloatInputBox;
-            if (flowBox != null && flowBox.LinearFlow.HasValue && flowBox.LinearFlow != UseLinearFlow && flowBox.Text.Length > 0)
+            if (flowBox != null && flowBox.LimitedInLinearFlow.HasValue && flowBox.LimitedInLinearFlow != UseLinearFlow && flowBox.Text.Length > 0)
                 flowBox.FloatValue = UseLinearFlow ? api.GetLinearFlow(flowBox.FloatValue) : api.GetFlowFromLinearFlow(flowBox.FloatValue);
-            if (flowBox != null) flowBox.LinearFlow = UseLinearFlow;
+            if (flowBox != null) flowBox.LimitedInLinearFlow = UseLinearFlow;
             if (unitLabel != null) unitLabel.Text = unit;
             if (rangeLabel != null)
                 rangeLabel.Text = "(" + DecimalNumberInputBox<float>.FormatValue(min, decimals, false) + "-" + DecimalNumberInputBox<float>.FormatValue(max, decimals, true) + ")";
