@@ -351,16 +351,16 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
 
         private void CheckIfColumnIsValid()
         {
-            Boolean VariablesChanged = false;
+            Boolean columnChanged = false;
             ColumnTypeData columnTypeData = Handler.PhaseAPI.GetColumnTypeParameters(Handler.PhaseAPI.ColumnTypeName);
-            string MethodColumnHarwareName = columnTypeData.Name;
+            string methodColumnName = columnTypeData.Name;
             // A hardware name that differs from the last validated one marks the column as
             // changed. The verified or custom choice below is then reset from the resin status.
-            if (!MethodColumnHarwareName.Equals(ValidatedColumnName))
+            if (!methodColumnName.Equals(ValidatedColumnName))
             {
-                VariablesChanged = true;
+                columnChanged = true;
             }
-            ValidatedColumnName = MethodColumnHarwareName;
+            ValidatedColumnName = methodColumnName;
 
             string methodColumn = Handler.PhaseAPI.ColumnTypeName;
             ColumnTypeData anyColumnTypeData = Handler.PhaseAPI.GetColumnTypeParameters(Handler.PhaseAPI.ColumnTypeName);
@@ -380,7 +380,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
                 IgnoreEvents = true;
                 // Verified versus custom is reselected only when the column hardware changed.
                 // Otherwise the user's choice is kept and only the availability is updated.
-                if (VariablesChanged)
+                if (columnChanged)
                 {
                     radGEApprovedPacking.Checked = IPVerifiedMedia;
                     radCustomPackingSettings.Checked = !IPVerifiedMedia;
@@ -829,16 +829,16 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
         private void CalculateColumnSpecificData(ColumnTypeData ColumnParameters,
             float IPColumnDiameter, float IPAdaptorDiameter, float IPBedImpactWarningOffset, float IPSlurryVolumeFactor)
         {
-            float IPColDiameter = 0.0f;
-            float IPAnulaDetectorDiameter = 0.0f;
+            float IPColumnArea = 0.0f;
+            float IPAdaptorArea = 0.0f;
 
             // Circle area from diameter, d² · π / 4. For the 5.0 cm column this is about 19.63
             // cm².
-            IPColDiameter = IPColumnDiameter * IPColumnDiameter * 3.14159265359f * 0.25f;
+            IPColumnArea = IPColumnDiameter * IPColumnDiameter * 3.14159265359f * 0.25f;
             // The same formula for the adaptor. 1.58 cm gives about 1.96 cm², so the hydraulic
             // area for the 5.0 cm column is about 17.67 cm².
-            IPAnulaDetectorDiameter = IPAdaptorDiameter * IPAdaptorDiameter * 3.14159265359f * 0.25f;
-            PropertyData.IPHydralicArea = IPColDiameter - IPAnulaDetectorDiameter;
+            IPAdaptorArea = IPAdaptorDiameter * IPAdaptorDiameter * 3.14159265359f * 0.25f;
+            PropertyData.IPHydralicArea = IPColumnArea - IPAdaptorArea;
             // Distance from the bed to the adapter at method start is the packing factor times the
             // target bed height. For example, 1.15 × 20 cm = 23 cm. Pack-to-bed-height sets the
             // factor to 1.0, so the distance equals the bed height.
@@ -863,21 +863,21 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
             // zero adapter velocity gives float infinity here, not an exception.
             PropertyData.EstimatedTime = IPColumnAvailableLengthWhenPacking / PropertyData.AdapterVelocity;
             // 0.435 × 60 ≈ 26.1. The label below shows this number with a "min" suffix.
-            PropertyData.EstimatedTime = PropertyData.EstimatedTime * 60; //From min into seconds.
+            PropertyData.EstimatedTime = PropertyData.EstimatedTime * 60; //From hours into minutes.
             PropertyData.EstimatedTime = (float)Math.Round(PropertyData.EstimatedTime, 1);
 
 
             // Lowest slurry concentration that still fits in the column. Example: 100 × 23 × 1.05
             // / 54.11 ≈ 44.6 %. An unknown resin has a slurry factor of 0, which gives 0 and is
             // then lifted to the 20 % floor.
-            float IPSlurryConcentration = 100.0f * ColumnBedDistanceInMethodStart * IPSlurryVolumeFactor / PropertyData.IPColumnLength;
-            IPSlurryConcentration = Math.Max(IPSlurryConcentration, 20.0f); //Sets the min value of conc to 20 %.
+            float IPMinSlurryConcentration = 100.0f * ColumnBedDistanceInMethodStart * IPSlurryVolumeFactor / PropertyData.IPColumnLength;
+            IPMinSlurryConcentration = Math.Max(IPMinSlurryConcentration, 20.0f); //Sets the min value of conc to 20 %.
             // Settled resin volume in litres, converted from cm³ by the /1000. Example: 19.63 × 23
             // × 1.05 / 1000 ≈ 0.474 l.
             IPTheoreticalMediumVolume = (float)(Math.Pow(IPColumnDiameter, 2) * Math.PI * 0.25f * ColumnBedDistanceInMethodStart * IPSlurryVolumeFactor) / 1000;
             // Must run before GenerateSlurryRecipe, because the recipe divides by the clamped
             // concentration value.
-            UpdateSlurryConcentrationRange(IPSlurryConcentration);
+            UpdateSlurryConcentrationRange(IPMinSlurryConcentration);
             GenerateSlurryRecipe();
 
             this.UpdateAdapterVelocityRange();
@@ -1087,27 +1087,27 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
             {
                 CalculateFlowConditioningFlowRate(ColumnParameters.BedHeight, IPFlowConditioningDefaultFlowParameterA,
                     IPFlowConditioningDefaultFlowParameterB, IPFlowConditioningDefaultFlowParameterC, IPFlowConditioningDefaultFlowParameterD);
-                AssertFlowConditioningFlowRateWithinLimits();
+                ClampFlowConditioningDefaultFlowToLimits();
             }
         }
 
-        void AssertFlowConditioningFlowRateWithinLimits()
+        void ClampFlowConditioningDefaultFlowToLimits()
         {
             // Limits are first rounded inward to the field's decimals, so the clamped default
             // never rounds outside the allowed range. With max 150.456 and 2 decimals, the max
             // becomes 150.45. With min 0.123, the min becomes 0.13.
             int decimals = txtFlowConditioningFlowRate.Decimals;  //Get range close to limits
-            float multiplyAndDivideWith = Convert.ToSingle(Math.Pow(10.0f, decimals));
-            float noDecimalsMax = Convert.ToSingle(Math.Floor(txtFlowConditioningFlowRate.MaxValue * multiplyAndDivideWith) / multiplyAndDivideWith);
-            float noDecimalsMin = Convert.ToSingle(Math.Ceiling(txtFlowConditioningFlowRate.MinValue * multiplyAndDivideWith) / multiplyAndDivideWith);
+            float decimalScale = Convert.ToSingle(Math.Pow(10.0f, decimals));
+            float roundedMax = Convert.ToSingle(Math.Floor(txtFlowConditioningFlowRate.MaxValue * decimalScale) / decimalScale);
+            float roundedMin = Convert.ToSingle(Math.Ceiling(txtFlowConditioningFlowRate.MinValue * decimalScale) / decimalScale);
 
-            if (IPFlowConditioningDefaultFlow > noDecimalsMax)
+            if (IPFlowConditioningDefaultFlow > roundedMax)
             {
-                IPFlowConditioningDefaultFlow = noDecimalsMax;
+                IPFlowConditioningDefaultFlow = roundedMax;
             }
-            else if (IPFlowConditioningDefaultFlow < noDecimalsMin)
+            else if (IPFlowConditioningDefaultFlow < roundedMin)
             {
-                IPFlowConditioningDefaultFlow = noDecimalsMin;
+                IPFlowConditioningDefaultFlow = roundedMin;
             }
         }
 
