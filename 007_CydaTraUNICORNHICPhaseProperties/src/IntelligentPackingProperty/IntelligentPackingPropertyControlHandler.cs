@@ -393,13 +393,13 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
         /// </summary>
         internal StringCollection GetColumnPositionList()
         {
-            StringCollection inlets = new StringCollection();
+            StringCollection columnPositions = new StringCollection();
             string[] items = PhaseAPI.GetParameterValueTextsForVariable(DefaultFile, base.PhaseBlockName, VariableColumnPosition);
             if (items != null)
             {
-                inlets.AddRange(items);
+                columnPositions.AddRange(items);
             }
-            return inlets;
+            return columnPositions;
         }
 
         protected override void AdditionalInit()

@@ -203,11 +203,11 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 var data = (StringCollection)localArgs.eventTypeData; // message parameters
                 if (data != null)
                 {
-                    var sender_name = data[0]; // name of block that sent the update message
-                    var msg_type = data[1]; // message
-                    if (!sender_name.Equals(PhaseBlockName)) // ignore your own messages
+                    var senderBlockName = data[0]; // name of block that sent the update message
+                    var phaseDataItem = data[1]; // message
+                    if (!senderBlockName.Equals(PhaseBlockName)) // ignore your own messages
                     {
-                        Control.UpdateFromPhaseDataExchangeItems(msg_type);
+                        Control.UpdateFromPhaseDataExchangeItems(phaseDataItem);
                     }
                 }
             }
@@ -215,7 +215,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
 
         /// <summary>
         /// Builds the wash phase from the settings. Two counters give the insert positions:
-        /// noOfInstruction for steps in the phase block, and noOfInstructionFraction for steps
+        /// instructionIndexInPhaseBlock for steps in the phase block, and instructionIndexInFractionationBlock for steps
         /// inside the current start or stop frac block. Each import advances its counter, so later
         /// imports land after earlier ones.
         /// </summary>
@@ -231,8 +231,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 flowRate = PhaseAPI.GetFlowFromLinearFlow(flowRate);
             }
 
-            var noOfInstruction = 1;
-            var noOfInstructionFraction = 1;
+            var instructionIndexInPhaseBlock = 1;
+            var instructionIndexInFractionationBlock = 1;
 
             // With no fractionation chosen and no ongoing one to continue, the phase starts with a
             // stop frac block. That block holds a stop for every fractionation type the system
@@ -240,21 +240,21 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
             if (!(localSettings.FractionationData.IsFracFractionation) && !(localSettings.FractionationData.IsOutletFractionation) && !(localSettings.FractionationData.IsContinueOngoingFractionation))
             {
                 ImportBlock(FractionationFileFrac1, BlockNameForStopFrac);
-                noOfInstruction++;
+                instructionIndexInPhaseBlock++;
                 // Positions inside the new stop frac block start again at 1.
-                noOfInstructionFraction = 1;
+                instructionIndexInFractionationBlock = 1;
                 if (hasFracPrimary)
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
-                    ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                 }
                 if (hasFracSecondary)
                 {
-                    ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
-                    ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
+                    ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                 }
-                ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
-                ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
+                ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
             }            
 
             // Inlet instructions are added only when BufferPro is off.
@@ -265,31 +265,31 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 // its own inlet variables, and the user's choice is written into them.
                 if (localSettings.UseSameInlets)
                 {
-                    ImportInstruction(MethodFile, BlockNameForSameInlets, 1, "", noOfInstruction++, 0f, new[] { InstructionInletA });
-                    ImportInstruction(MethodFile, BlockNameForSameInlets, 2, "", noOfInstruction++, 0f, new[] { InstructionInletB });
+                    ImportInstruction(MethodFile, BlockNameForSameInlets, 1, "", instructionIndexInPhaseBlock++, 0f, new[] { InstructionInletA });
+                    ImportInstruction(MethodFile, BlockNameForSameInlets, 2, "", instructionIndexInPhaseBlock++, 0f, new[] { InstructionInletB });
                 }
                 else
                 {
-                    ImportInstruction(DefaultFile, BlockNameForWashInlets, 1, "", noOfInstruction++);
-                    ImportInstruction(DefaultFile, BlockNameForWashInlets, 2, "", noOfInstruction++);
+                    ImportInstruction(DefaultFile, BlockNameForWashInlets, 1, "", instructionIndexInPhaseBlock++);
+                    ImportInstruction(DefaultFile, BlockNameForWashInlets, 2, "", instructionIndexInPhaseBlock++);
                     
                     UpdateVariableDefaultValueFromValueText(VariableWashInletA, localSettings.InletA);
                     UpdateVariableDefaultValueFromValueText(VariableWashInletB, localSettings.InletB);
                 }
             }
 
-            ImportInstruction(DefaultFile, BlockNameForGradient, 1, "", noOfInstruction++);
+            ImportInstruction(DefaultFile, BlockNameForGradient, 1, "", instructionIndexInPhaseBlock++);
             UpdateVariableDefaultValue(VariablePercB, localSettings.PercB);
 
             // Same flow reuses the method-wide flow and pressure control. Otherwise the wash gets
             // its own flow variable.
             if (localSettings.UseSameFlowRate)
             {
-                ImportInstruction(MethodFile, BlockNameForSameFlow, 1, "", noOfInstruction++, 0f, new[] { "Flow rate", VariablePressureControl });                
+                ImportInstruction(MethodFile, BlockNameForSameFlow, 1, "", instructionIndexInPhaseBlock++, 0f, new[] { "Flow rate", VariablePressureControl });                
             }
             else
             {
-                ImportInstruction(DefaultFile, BlockNameForWashFlow, 1, "", noOfInstruction++, 0f, new[] { VariablePressureControl });
+                ImportInstruction(DefaultFile, BlockNameForWashFlow, 1, "", instructionIndexInPhaseBlock++, 0f, new[] { VariablePressureControl });
                 // Queued actions are applied before and after switching the variable to linear
                 // flow, so the switch acts on the imported instruction and the default is then set
                 // in the right unit.
@@ -304,23 +304,23 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
             if (localSettings.Fill)
             {
                 float lower_limit, higher_limit;
-                int no_digits;
-                PhaseAPI.GetParameterRange(InstructionSystemFlow, ParameterFlowRate, out lower_limit, out higher_limit, out no_digits);
+                int decimalCount;
+                PhaseAPI.GetParameterRange(InstructionSystemFlow, ParameterFlowRate, out lower_limit, out higher_limit, out decimalCount);
                 // The BufferPro fill block is used only when BufferPro is on and the system flow
                 // upper limit is above 30. A system whose upper limit is 30 or less gets the plain
                 // fill block.
                 if (PhaseAPI.BufferProStatus && higher_limit > LimitDifferenceBetweenHighAndLowFlowSystem)
                 {
-                    ImportInstruction(DefaultFile, BlockNameForFillSystemBufferPro, 1, "", noOfInstruction++);
+                    ImportInstruction(DefaultFile, BlockNameForFillSystemBufferPro, 1, "", instructionIndexInPhaseBlock++);
                 }
                 else
                 {
-                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 1, "", noOfInstruction++);
+                    ImportInstruction(DefaultFile, BlockNameForFillSystem, 1, "", instructionIndexInPhaseBlock++);
                 }
             }
 
             // Restart inside-block positions for the start frac block.
-            noOfInstructionFraction = 1;
+            instructionIndexInFractionationBlock = 1;
 
             float peakFracMinPeakWidth = localSettings.FractionationData.PeakFractionationSettingsData.MinPeakWidth;
             // When the default is chosen, the default minimum peak width replaces the entered one.
@@ -336,49 +336,49 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
             if (localSettings.FractionationData.IsFracFractionation || localSettings.FractionationData.IsOutletFractionation)
             {
                 ImportBlock(FractionationFileFrac1, BlockNameForStartFrac, "");
-                noOfInstruction++;
+                instructionIndexInPhaseBlock++;
                 if (hasFracPrimary)
                 {
                     if (!(localSettings.FractionationData.IsFracFractionation && localSettings.FractionationData.IsFrac1 && localSettings.FractionationData.IsPeakFractionation))
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStartFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     }
                     if (!(localSettings.FractionationData.IsFracFractionation && localSettings.FractionationData.IsFrac1 && localSettings.FractionationData.IsFixedVolumeFractionation))
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStartFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     }
                 }
                 if (hasFracSecondary)
                 {
                     if (!(localSettings.FractionationData.IsFracFractionation && localSettings.FractionationData.IsFrac2 && localSettings.FractionationData.IsPeakFractionation))
                     {
-                        ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStartFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     }
                     if (!(localSettings.FractionationData.IsFracFractionation && localSettings.FractionationData.IsFrac2 && localSettings.FractionationData.IsFixedVolumeFractionation))
                     {
-                        ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStartFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     }
                 }
                 if (!(localSettings.FractionationData.IsOutletFractionation && localSettings.FractionationData.IsPeakFractionation))
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                 }
                 // Fixed volume and fixed outlet both use the outlet frac instruction, so neither
                 // one is stopped here when outlet fractionation is chosen.
                 if (!(localSettings.FractionationData.IsOutletFractionation && (localSettings.FractionationData.IsFixedVolumeFractionation || localSettings.FractionationData.IsFixedOutletFractionation)))
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                 }
             }
 
             // frac 1
             if (localSettings.FractionationData.IsFracFractionation && localSettings.FractionationData.IsFrac1)
             {
-                ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 3, BlockNameForStartFrac, noOfInstructionFraction++);
+                ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 3, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                 UpdateVariableDefaultValueFromValueText(VariableFracLastTubeReached, localSettings.FractionationData.AdvancedFractionationSettingsData.LastTubeReached);
                 if (localSettings.FractionationData.IsFixedVolumeFractionation)
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 1, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     UpdateVariableDefaultValueFromValueText(VariableFracTubeType, localSettings.FractionationData.FractionationDestination);
                     UpdateVariableDefaultValue(VariableFracVolume, localSettings.FractionationData.FixedFractionationVolume, localSettings.FractionationData.FixedFractionationVolume.ToString());
                     // Fixed volume and peak fractionation read the same start position setting.
@@ -388,8 +388,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 {
                     // The peak settings block always comes from the frac 1 file, for frac 2 and
                     // outlet peak frac as well. It goes before the peak frac instruction.
-                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFracSettings, 1, BlockNameForStartFrac, noOfInstructionFraction++);
-                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 1, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFracSettings, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     UpdateVariableDefaultValueFromValueText(VariablePeakFracTubeType, localSettings.FractionationData.PeakFractionationDestination);
                     UpdateVariableDefaultValue(VariablePeakFracVolume, localSettings.FractionationData.PeakFractionationVolume, localSettings.FractionationData.PeakFractionationVolume.ToString());
                     UpdateVariableDefaultValueFromValueText(VariablePeakFracStartPosition, localSettings.FractionationData.AdvancedFractionationSettingsData.StartPosition);
@@ -407,13 +407,13 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 if (localSettings.FractionationData.IsFixedVolumeFractionation)
                 {
                     // Frac 2 sets only the volume, with no tube type or start position.
-                    ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 1, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     UpdateVariableDefaultValue(VariableFracVolume2, localSettings.FractionationData.FixedFractionationVolume, localSettings.FractionationData.FixedFractionationVolume.ToString());
                 }
                 if (localSettings.FractionationData.IsPeakFractionation)
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFracSettings, 1, BlockNameForStartFrac, noOfInstructionFraction++);
-                    ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 1, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFracSettings, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
+                    ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     UpdateVariableDefaultValue(VariablePeakFracVolume2, localSettings.FractionationData.PeakFractionationVolume, localSettings.FractionationData.PeakFractionationVolume.ToString());
                     UpdateVariableDefaultValueFromValueText(VariablePeakFracSource, localSettings.FractionationData.PeakFractionationSettingsData.Signal);
                     UpdateVariableDefaultValueFromValueText(VariablePeakFracMode, localSettings.FractionationData.PeakFractionationSettingsData.Mode);
@@ -428,7 +428,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
             {
                 if (localSettings.FractionationData.IsFixedVolumeFractionation || localSettings.FractionationData.IsFixedOutletFractionation)
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 1, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     UpdateVariableDefaultValueFromValueText(VariableOutletFracStartPosition, localSettings.FractionationData.FractionationDestination);
                     // Fixed outlet collects into one outlet only. Its volume is set to 20000 so
                     // that one fraction takes the whole wash.
@@ -452,8 +452,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 }
                 if (localSettings.FractionationData.IsPeakFractionation)
                 {
-                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFracSettings, 1, BlockNameForStartFrac, noOfInstructionFraction++);
-                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 1, BlockNameForStartFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForPeakFracSettings, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 1, BlockNameForStartFrac, instructionIndexInFractionationBlock++);
                     UpdateVariableDefaultValueFromValueText(VariableOutletPeakFracStartPosition, localSettings.FractionationData.PeakFractionationDestination);
                     if (localSettings.FractionationData.IsFixedOutletFractionation)
                     {
@@ -486,7 +486,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 ImportBlock(DefaultFile, BlockNameForConditional);
                 // The conditional block counts as one step in the phase, so later instructions go
                 // after it.
-                noOfInstruction++;
+                instructionIndexInPhaseBlock++;
                 ImportBlock(DefaultFile, VariableDelayBeforeWashWatch, BlockNameForConditional);
 
                 // The wash type is matched to the list entry text exactly; a value that matches
@@ -496,7 +496,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                     // The UV watch instruction goes to position 2 inside the conditional block.
                     // The ending instruction 3 goes into the phase itself.
                     ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 4, BlockNameForConditional, 2);
-                    ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", noOfInstruction++);
+                    ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", instructionIndexInPhaseBlock++);
                     UpdateVariableDefaultValue(VariableUVLessThan, localSettings.UVTreshold, localSettings.UVTreshold.ToString());
                     UpdateVariableDefaultValue(VariableMaxWashVolume, localSettings.MaxWashVolume, localSettings.MaxWashVolume.ToString());
                 }
@@ -506,7 +506,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                     // and 3: the watch and the UV parameters for the accepted fluctuation.
                     ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 1, BlockNameForConditional, 2);
                     ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 2, BlockNameForConditional, 3);
-                    ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", noOfInstruction++);
+                    ImportInstruction(DefaultFile, BlockNameForConditionalInPhaseMethodFile, 3, "", instructionIndexInPhaseBlock++);
                     UpdateVariableDefaultValue(VariableMaxWashVolume, localSettings.MaxWashVolume, localSettings.MaxWashVolume.ToString());
                     UpdateVariableDefaultValue(VariableStableSignal, localSettings.StabilityTime, localSettings.StabilityTime.ToString());
                     UpdateVariableDefaultValue(VariableDeltaBaseUV, localSettings.UVFluctuation, localSettings.UVFluctuation.ToString());
@@ -521,8 +521,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 if (localSettings.FractionationData.IsFracFractionation || localSettings.FractionationData.IsOutletFractionation || localSettings.FractionationData.IsContinueOngoingFractionation)
                 {
                     ImportBlock(FractionationFileFrac1, BlockNameForStopFrac);
-                    noOfInstruction++;
-                    noOfInstructionFraction = 1;
+                    instructionIndexInPhaseBlock++;
+                    instructionIndexInFractionationBlock = 1;
                 }
                 // Frac 1 and frac 2 are stopped only when their collector is present, so a chosen
                 // collector that is missing gets an empty stop block.
@@ -530,49 +530,49 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.WashProperty
                 {
                     if (localSettings.FractionationData.IsPeakFractionation)
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
                     if (localSettings.FractionationData.IsFixedVolumeFractionation)
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
                 }
                 else if (localSettings.FractionationData.IsFracFractionation && localSettings.FractionationData.IsFrac2 && hasFracSecondary)
                 {
                     if (localSettings.FractionationData.IsPeakFractionation)
                     {
-                        ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
                     if (localSettings.FractionationData.IsFixedVolumeFractionation)
                     {
-                        ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
                 }
                 else if (localSettings.FractionationData.IsOutletFractionation)
                 {
                     if (localSettings.FractionationData.IsPeakFractionation)
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }                    
                     if (localSettings.FractionationData.IsFixedVolumeFractionation || localSettings.FractionationData.IsFixedOutletFractionation)
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
                 }
                 else if (localSettings.FractionationData.IsContinueOngoingFractionation)
                 {
                     if (hasFracPrimary)
                     {
-                        ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
-                        ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
+                        ImportInstruction(FractionationFileFrac1, BlockNameForFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
                     if (hasFracSecondary)
                     {
-                        ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
-                        ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                        ImportInstruction(FractionationFileFrac2, BlockNameForPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
+                        ImportInstruction(FractionationFileFrac2, BlockNameForFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                     }
-                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
-                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStopFrac, noOfInstructionFraction++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletPeakFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
+                    ImportInstruction(FractionationFileFrac1, BlockNameForOutletFrac, 2, BlockNameForStopFrac, instructionIndexInFractionationBlock++);
                 }
             }            
             // Applies the imports and value updates still queued.
