@@ -16,7 +16,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
         #region Attributes and Constants
 
         /// <summary>
-        /// #7426: Check if MiscPropertyControl is initialized.
+        /// Check if MiscPropertyControl is initialized.
         /// </summary>
         private bool mInitialized = false;
         #endregion

@@ -99,7 +99,7 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
         }
 
         /// <summary>
-        /// This method is called from PhasePropertyHandlerControl to update the method.
+        /// This method is called from PhasePropertyControl to update the method.
         /// </summary>
         /// <param name="settings">Control data.</param>
         public override void DefineMethodPhase(PhasePropertyControlSettings settings)

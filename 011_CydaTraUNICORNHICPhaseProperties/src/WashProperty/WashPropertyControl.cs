@@ -160,7 +160,7 @@ public class WashPropertyControl : PhasePropertyControl, IWashPropertyControl, I
             if (phaseProperties != null)
             {
                 this.Settings = SerializationUtilities.LoadSettings(phaseProperties, System.Reflection.Assembly.GetExecutingAssembly());
-                    //use Serializationware .NET to convert from the XML format to the settings object (all at once!)
+                    //use SerializationUtilities to convert from the XML format to the settings object (all at once!)
                 if (this.Settings == null)
                 {
                     throw new APIArgumentException();
@@ -182,7 +182,7 @@ public class WashPropertyControl : PhasePropertyControl, IWashPropertyControl, I
 
         protected override PhasePropertyXmlDocument ExportPhaseProperties()
         {
-            return SerializationUtilities.SaveSettings(this.PropertyData); //use Serialization .NET to from the settings object to the XML format (all at once!)
+            return SerializationUtilities.SaveSettings(this.PropertyData); //use SerializationUtilities to convert from the settings object to the XML format (all at once!)
         }
 
         /// <summary>
