@@ -222,8 +222,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty {
             // before that point, the catch does not restore it and the boxes stay unclamped.
             try
 			{
-				 ((ValidatedInputBox)this.fractionationControl.FixedFractionationVolumeInputBox).ForceRange = false;
-				 ((ValidatedInputBox)this.fractionationControl.MaxPeakFractionationVolumeInputBox).ForceRange = false;
+				 this.fractionationControl.FixedFractionationVolumeInputBox.ForceRange = false;
+				 this.fractionationControl.MaxPeakFractionationVolumeInputBox.ForceRange = false;
 
                this.chkSameFlowRateAsMain.Checked = this.PropertyData.UseSameFlowRate;
 
@@ -407,8 +407,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty {
                     this.mNotYetUpdatedWithMethodSettingsUnits = false;
                 }
 
-				((ValidatedInputBox)this.fractionationControl.FixedFractionationVolumeInputBox).ForceRange = true;
-				((ValidatedInputBox)this.fractionationControl.MaxPeakFractionationVolumeInputBox).ForceRange = true;
+				this.fractionationControl.FixedFractionationVolumeInputBox.ForceRange = true;
+				this.fractionationControl.MaxPeakFractionationVolumeInputBox.ForceRange = true;
 			}
             catch (Exception ex)
             {
@@ -647,16 +647,14 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty {
 
 				// Wash Sample Pump with Buffer after Sample Application 
 				// - always enabled, when WASH is not possible to be performed simultanously.
-				var enableWashAfter = this.radInjectAllSample.Checked && this.radDirectLoading.Checked;
-				var showWashAfter   = !enableWashAfter;
+				var washAfterForced = this.radInjectAllSample.Checked && this.radDirectLoading.Checked;
+				var washAfterSelectable = !washAfterForced;
 
-				if ( this.chkWashSamplePumpAfter.Enabled != showWashAfter )
-					this.chkWashSamplePumpAfter.Enabled = showWashAfter;
+				if ( this.chkWashSamplePumpAfter.Enabled != washAfterSelectable )
+					this.chkWashSamplePumpAfter.Enabled = washAfterSelectable;
 
-				var showLabelWashAfter = !showWashAfter;
-
-				if ( this.lblChkWashSamplePumpAfter.Visible != showLabelWashAfter )
-					this.lblChkWashSamplePumpAfter.Visible = showLabelWashAfter;
+				if ( this.lblChkWashSamplePumpAfter.Visible != washAfterForced )
+					this.lblChkWashSamplePumpAfter.Visible = washAfterForced;
 			}
 
 			this.AdjustAvailabilityWashNote();
@@ -671,10 +669,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty {
 		{
 			var washEnabled       = this.pnlPrepareSamplePump.Enabled && this.chkWashSamplePump.Enabled && this.chkWashSamplePump.Checked;
 			var washAfterEnabled  = this.pnlPrepareSamplePump.Enabled && this.chkWashSamplePumpAfter.Checked && (this.chkWashSamplePumpAfter.Enabled || this.lblChkWashSamplePumpAfter.Visible );
-   
-			var washAfterVisible  = washAfterEnabled;
 
-			bool visibleLblWashBuffer = washEnabled || washAfterVisible;
+			bool visibleLblWashBuffer = washEnabled || washAfterEnabled;
 
 
 			if ( this.lblNoteForWashBuffer.Visible != visibleLblWashBuffer )
