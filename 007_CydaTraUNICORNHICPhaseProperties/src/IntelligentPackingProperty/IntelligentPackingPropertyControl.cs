@@ -539,8 +539,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
 
                 // Flow-conditioning time gets fixed limits here instead of a range taken from the
                 // method.
-                txtFlowConditioningTime.MinValue = 0;
-                txtFlowConditioningTime.MaxValue = 999999;
+                txtFlowConditioningTime.MinValue = IntelligentPackingPropertyControlHandler.LimitMinValueForEndBlock;
+                txtFlowConditioningTime.MaxValue = IntelligentPackingPropertyControlHandler.LimitMaxValueForEndBlock;
 
             }
             catch (Exception ex)

@@ -333,8 +333,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.MiscProperty
                 // Delay volume uses a fixed range of 0 to 999999 rather than a strategy range.
                 // This replaces the designer's full float range, so negative volumes are out of
                 // range.
-                this.txtDelayVolume.MinValue = 0.0f;
-                this.txtDelayVolume.MaxValue = 999999.0f;
+                this.txtDelayVolume.MinValue = MiscPropertyControlHandler.LimitMinValueForEndBlock;
+                this.txtDelayVolume.MaxValue = MiscPropertyControlHandler.LimitMaxValueForEndBlock;
             }
             catch (Exception ex)
             {

@@ -747,29 +747,29 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.SampleApplicationProperty {
 
 				// These volumes have no method variable to take a range from, so a fixed range of
 				// 0 to 999999 is used. ForceRange, set in the constructor, clamps entries to it.
-				this.txtEmptyLoopWith.MinValue = 0;
-				this.txtEmptyLoopWith.MaxValue = 999999;
+				this.txtEmptyLoopWith.MinValue = SampleApplicationPropertyControlHandler.LimitMinValueForEndBlock;
+				this.txtEmptyLoopWith.MaxValue = SampleApplicationPropertyControlHandler.LimitMaxValueForEndBlock;
 				this.lblEmptyLoopWithRange.Text = this.txtEmptyLoopWith.GetRangeAsString();
 
-				this.txtFillLoopWith.MinValue = 0;
-				this.txtFillLoopWith.MaxValue = 999999;
+				this.txtFillLoopWith.MinValue = SampleApplicationPropertyControlHandler.LimitMinValueForEndBlock;
+				this.txtFillLoopWith.MaxValue = SampleApplicationPropertyControlHandler.LimitMaxValueForEndBlock;
 				this.lblFillLoopWithRange.Text = this.txtFillLoopWith.GetRangeAsString();
 
-				this.txtFixedSampleVolume.MinValue = 0;
-				this.txtFixedSampleVolume.MaxValue = 999999;
+				this.txtFixedSampleVolume.MinValue = SampleApplicationPropertyControlHandler.LimitMinValueForEndBlock;
+				this.txtFixedSampleVolume.MaxValue = SampleApplicationPropertyControlHandler.LimitMaxValueForEndBlock;
                 this.lblFixedSampleVolumeRange.Text = this.txtFixedSampleVolume.GetRangeAsString();
 
-				this.txtFinalizeVolume.MinValue = 0;
-				this.txtFinalizeVolume.MaxValue = 999999;
+				this.txtFinalizeVolume.MinValue = SampleApplicationPropertyControlHandler.LimitMinValueForEndBlock;
+				this.txtFinalizeVolume.MaxValue = SampleApplicationPropertyControlHandler.LimitMaxValueForEndBlock;
 				
                 this.Handler.SetRange("Hold until", "Timeout", this.txtMaximumVolumeForInjectAll.InnerTextBox);
                 this.lblMaximumVolumeForInjectAllRange.Text = this.txtMaximumVolumeForInjectAll.GetRangeAsString();
 
-				this.txtPrimeSampleInlet.MinValue = 0;
-				this.txtPrimeSampleInlet.MaxValue = 999999;
+				this.txtPrimeSampleInlet.MinValue = SampleApplicationPropertyControlHandler.LimitMinValueForEndBlock;
+				this.txtPrimeSampleInlet.MaxValue = SampleApplicationPropertyControlHandler.LimitMaxValueForEndBlock;
 
-				this.txtSampleVolumeForSuperloop.MinValue = 0;
-				this.txtSampleVolumeForSuperloop.MaxValue = 999999;
+				this.txtSampleVolumeForSuperloop.MinValue = SampleApplicationPropertyControlHandler.LimitMinValueForEndBlock;
+				this.txtSampleVolumeForSuperloop.MaxValue = SampleApplicationPropertyControlHandler.LimitMaxValueForEndBlock;
 				this.lblSampleVolumeForSuperloopRange.Text = this.txtSampleVolumeForSuperloop.GetRangeAsString();
 
 

@@ -853,12 +853,12 @@ public class WashPropertyControl : PhasePropertyControl, IWashPropertyControl, I
 
                 // The wash volume limits are fixed at 0 to 999999. They replace the designer's
                 // limits of 10000 and 1000.
-                txtTotalWashVolume.MinValue = 0;
-                txtTotalWashVolume.MaxValue = 999999;
+                txtTotalWashVolume.MinValue = WashPropertyControlHandler.LimitMinValueForEndBlock;
+                txtTotalWashVolume.MaxValue = WashPropertyControlHandler.LimitMaxValueForEndBlock;
                 this.lblTotalWashVolumeRange.Text = this.txtTotalWashVolume.GetRangeAsString();
 
-                txtMaxWashVolume.MinValue = 0;
-                txtMaxWashVolume.MaxValue = 999999;
+                txtMaxWashVolume.MinValue = WashPropertyControlHandler.LimitMinValueForEndBlock;
+                txtMaxWashVolume.MaxValue = WashPropertyControlHandler.LimitMaxValueForEndBlock;
                 this.lblMaxWashVolumeRange.Text = this.txtMaxWashVolume.GetRangeAsString();
 
                 this.fractionationControl.FractionationTypeItems.Clear();
