@@ -1674,9 +1674,6 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.EquilibrationProperty
                 if (hasPHSensor)
                 {
                     cboEquilibrateUntilConditions.Items.Add("Conductivity less than followed by stable pH");
-                }
-                if (hasPHSensor)
-                {
                     cboEquilibrateUntilConditions.Items.Add("Stable pH");
                 }
                 cboEquilibrateUntilConditions.Items.Add("Stable UV");
