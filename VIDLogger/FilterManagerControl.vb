@@ -134,6 +134,7 @@ Public Class FilterManagerControl
         For Each filter As IFilter In m_colFilters
             If filter.IsSelected Then ad.Add(filter)
         Next
+        ad.Reverse()
         For Each filter As IFilter In ad
             Dim idx As Integer = m_colFilters.IndexOf(filter)
             ' The last filter cannot move further down and stays where it is.
