@@ -26,25 +26,29 @@ Public Class TextFilter
         AddHandler m_control.Delete, AddressOf OnDelete
     End Sub
     ''' <summary>
-    ''' The other fields are stored before the Regex is built. An invalid pattern makes New Regex
-    ''' throw after they have already changed.
+    ''' The Regex is built before the other fields are stored. An invalid pattern, such as one
+    ''' still being typed, leaves the filter as it was.
     ''' </summary>
     Public Sub Update(filterText As String, isRegExp As Boolean, filterResult As IFilter.FilterResult, backColor As System.Drawing.Color, isEnabled As Boolean)
-        m_filterInText = filterText
-        m_isFilterInRegExp = isRegExp
-        m_filterResult = filterResult
-        m_backColor = backColor
-        m_enabled = isEnabled
         ' VB string comparison treats Nothing as "", so both clear the compiled pattern.
         If filterText <> "" Then
             ' In plain-text mode the old Regex is kept, but Match ignores it while
             ' m_isFilterInRegExp is False.
             If isRegExp Then
-                m_filterInRegExp = New Regex(filterText)
+                Try
+                    m_filterInRegExp = New Regex(filterText)
+                Catch ex As ArgumentException
+                    Return
+                End Try
             End If
         Else
             m_filterInRegExp = Nothing
         End If
+        m_filterInText = filterText
+        m_isFilterInRegExp = isRegExp
+        m_filterResult = filterResult
+        m_backColor = backColor
+        m_enabled = isEnabled
     End Sub
     Private Function Match(le As clsLogEntry) As Boolean
         ' An empty or unset filter text matches no entry in either mode.
@@ -74,6 +78,8 @@ Public Class TextFilter
         ElseIf Me.Match(le) Then
             le.backColor = m_backColor
             Return m_filterResult
+        Else
+            Return IFilter.FilterResult.INDIFFERENT
         End If
     End Function
     Public Function getControl() As System.Windows.Forms.Control Implements IFilter.getControl
