@@ -130,7 +130,7 @@ Partial Class frmFilter
         'btnExport
         '
         Me.btnExport.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnExport.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnExport.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnExport.Location = New System.Drawing.Point(14, 209)
         Me.btnExport.Name = "btnExport"
         Me.btnExport.Size = New System.Drawing.Size(114, 25)
@@ -141,7 +141,7 @@ Partial Class frmFilter
         'btnImport
         '
         Me.btnImport.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnImport.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnImport.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnImport.Location = New System.Drawing.Point(14, 178)
         Me.btnImport.Name = "btnImport"
         Me.btnImport.Size = New System.Drawing.Size(114, 25)
