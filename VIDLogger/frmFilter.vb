@@ -79,7 +79,7 @@ Public Class frmFilter
             fs.WriteLine("<LogNames>")
             ' Only checked sources are saved.
             For Each item As clsFilterItem In list.CheckedItems
-                fs.WriteLine("<LogName Name=" & Chr(34) & item._name & Chr(34) + "/>")
+                fs.WriteLine("<LogName Name=" & Chr(34) & System.Security.SecurityElement.Escape(item._name) & Chr(34) + "/>")
             Next
             fs.WriteLine("</LogNames>")
             fs.Close()
