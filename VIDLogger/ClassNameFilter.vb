@@ -93,6 +93,8 @@ Public Class NameFilter
                 Return IFilter.FilterResult.INDIFFERENT
             End If
             Return m_filterResult
+        Else
+            Return IFilter.FilterResult.INDIFFERENT
         End If
     End Function
 
