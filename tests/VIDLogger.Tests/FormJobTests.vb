@@ -49,6 +49,13 @@ Public Class FormJobTests
             Assert.Contains("mem del: 0x1f00", messages())
             Assert.DoesNotContain("pressure high", messages())
 
+            ' An unfinished pattern typed into the emptied box leaves the filter with its empty text,
+            ' which matches nothing.
+            byText.Update("", True, IFilter.FilterResult.FORCE_INCLUDE, Color.Yellow, True)
+            byText.Update("(", True, IFilter.FilterResult.FORCE_INCLUDE, Color.Yellow, True)
+            CallMember(f, "DoRefresh")
+            Assert.Equal(6, Displayed(f).Count)
+
             ' A disabled filter has no say.
             byName.Update(IFilter.FilterResult.FORCE_EXCLUDE, Color.White, False, True)
             CallMember(f, "DoRefresh")
@@ -59,12 +66,13 @@ Public Class FormJobTests
     <Fact>
     Public Sub ExportsAndImportsTheCheckedNames()
         Dim nls = Path.Combine(TempDir(), "names.nls")
-        Dim items As New ArrayList From {New clsFilterItem("valve", False), New clsFilterItem("pump", False), New clsFilterItem("core", False)}
+        Dim items As New ArrayList From {New clsFilterItem("valve", False), New clsFilterItem("pump", False), New clsFilterItem("core", False), New clsFilterItem("inlet & outlet", False)}
         Using dlg As New frmFilter()
             dlg.ConnectData(items)
             Dim list = CType(Member(dlg, "list"), CheckedListBox)
             list.SetItemChecked(list.Items.IndexOf(items(0)), True)
             list.SetItemChecked(list.Items.IndexOf(items(1)), True)
+            list.SetItemChecked(list.Items.IndexOf(items(3)), True)
             AnswerFileDialog(nls, Sub() CallMember(dlg, "btnExport_Click", Nothing, EventArgs.Empty))
         End Using
         Dim text = File.ReadAllText(nls)
@@ -77,7 +85,27 @@ Public Class FormJobTests
             AnswerFileDialog(nls, Sub() CallMember(dlg, "btnImport_Click", Nothing, EventArgs.Empty))
             CallMember(dlg, "cmdOk_Click", Nothing, EventArgs.Empty)
         End Using
-        Assert.Equal({True, True, False}, items.Cast(Of clsFilterItem)().Select(Function(i) i._enabled).ToArray())
+        Assert.Equal({True, True, False, True}, items.Cast(Of clsFilterItem)().Select(Function(i) i._enabled).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SelectedFiltersMoveAsABlock()
+        Using f = NewForm(SampleLines)
+            Dim manager = CType(Member(f, "frmFilters"), frmFilterManager)
+            For i = 1 To 3
+                CallMember(manager, "brnAddTextFilter_Click", Nothing, EventArgs.Empty)
+            Next
+            Dim filters = manager.colFilters.Cast(Of IFilter)().ToArray()
+            For Each selected In filters.Take(2)
+                CType(Member(Member(selected.getControl(), "CommonFilterControl1"), "chkSelected"), CheckBox).Checked = True
+            Next
+            Dim rows = Function() CType(Member(manager, "FilterManagerControl1"), Control).Controls.Cast(Of Control)().ToArray()
+            CallMember(manager, "btnMoveDown_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({filters(2), filters(0), filters(1)}, manager.colFilters.Cast(Of IFilter)().ToArray())
+            Assert.Equal({filters(2).getControl(), filters(0).getControl(), filters(1).getControl()}, rows())
+            CallMember(manager, "btnMoveUp_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(filters, manager.colFilters.Cast(Of IFilter)().ToArray())
+        End Using
     End Sub
 
     <Fact>
