@@ -83,11 +83,11 @@ Public Class FilterManagerControl
     Public Sub DeleteSelected()
         ' Selected filters are gathered first because removing items from a list while enumerating
         ' it throws.
-        Dim ad As New System.Collections.ArrayList
+        Dim selected As New System.Collections.ArrayList
         For Each filter As IFilter In m_colFilters
-            If filter.IsSelected Then ad.Add(filter)
+            If filter.IsSelected Then selected.Add(filter)
         Next
-        For Each filter As IFilter In ad
+        For Each filter As IFilter In selected
             m_colFilters.Remove(filter)
             Me.Controls.Remove(filter.getControl)
             Call UpdateLayout()
@@ -95,11 +95,11 @@ Public Class FilterManagerControl
     End Sub
 
     Public Sub MoveSelectedUp()
-        Dim ad As New System.Collections.ArrayList
+        Dim selected As New System.Collections.ArrayList
         For Each filter As IFilter In m_colFilters
-            If filter.IsSelected Then ad.Add(filter)
+            If filter.IsSelected Then selected.Add(filter)
         Next
-        For Each filter As IFilter In ad
+        For Each filter As IFilter In selected
             Dim idx As Integer = m_colFilters.IndexOf(filter)
             ' A filter already at the top stays where it is.
             If idx > 0 Then
@@ -110,19 +110,19 @@ Public Class FilterManagerControl
 
         ' The controls get the same one-step moves as m_colFilters, then are re-added in that
         ' order because UpdateLayout stacks them by their index.
-        Dim ad2 As New System.Collections.ArrayList
+        Dim rows As New System.Collections.ArrayList
         For Each c As System.Windows.Forms.Control In Me.Controls
-            ad2.Add(c)
+            rows.Add(c)
         Next
-        For Each filter As IFilter In ad
-            Dim idx As Integer = ad2.IndexOf(filter.getControl)
+        For Each filter As IFilter In selected
+            Dim idx As Integer = rows.IndexOf(filter.getControl)
             If idx > 0 Then
-                ad2.RemoveAt(idx)
-                ad2.Insert(idx - 1, filter.getControl)
+                rows.RemoveAt(idx)
+                rows.Insert(idx - 1, filter.getControl)
             End If
         Next
         Me.Controls.Clear()
-        For Each c As System.Windows.Forms.Control In ad2
+        For Each c As System.Windows.Forms.Control In rows
             Me.Controls.Add(c)
         Next
         Call UpdateLayout()
@@ -130,12 +130,12 @@ Public Class FilterManagerControl
     End Sub
 
     Public Sub MoveSelectedDown()
-        Dim ad As New System.Collections.ArrayList
+        Dim selected As New System.Collections.ArrayList
         For Each filter As IFilter In m_colFilters
-            If filter.IsSelected Then ad.Add(filter)
+            If filter.IsSelected Then selected.Add(filter)
         Next
-        ad.Reverse()
-        For Each filter As IFilter In ad
+        selected.Reverse()
+        For Each filter As IFilter In selected
             Dim idx As Integer = m_colFilters.IndexOf(filter)
             ' The last filter cannot move further down and stays where it is.
             If idx + 1 < m_colFilters.Count Then
@@ -144,19 +144,19 @@ Public Class FilterManagerControl
             End If
         Next
 
-        Dim ad2 As New System.Collections.ArrayList
+        Dim rows As New System.Collections.ArrayList
         For Each c As System.Windows.Forms.Control In Me.Controls
-            ad2.Add(c)
+            rows.Add(c)
         Next
-        For Each filter As IFilter In ad
-            Dim idx As Integer = ad2.IndexOf(filter.getControl)
-            If idx + 1 < ad2.Count Then
-                ad2.RemoveAt(idx)
-                ad2.Insert(idx + 1, filter.getControl)
+        For Each filter As IFilter In selected
+            Dim idx As Integer = rows.IndexOf(filter.getControl)
+            If idx + 1 < rows.Count Then
+                rows.RemoveAt(idx)
+                rows.Insert(idx + 1, filter.getControl)
             End If
         Next
         Me.Controls.Clear()
-        For Each c As System.Windows.Forms.Control In ad2
+        For Each c As System.Windows.Forms.Control In rows
             Me.Controls.Add(c)
         Next
         Call UpdateLayout()
