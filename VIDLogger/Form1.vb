@@ -380,7 +380,8 @@ Public Class Form1
 
                 ' The lock keeps the UI thread's Clear, DoRefresh and Save As from seeing the
                 ' lists mid-update. In the receive path, every change to both lists happens inside
-                ' it.
+                ' it. The scrollbar and repaint calls wait for the UI thread, which may itself be
+                ' waiting for the lock, so they come after it.
                 SyncLock (colLogEntries)
                     Select Case (le.loglevel)
                         Case clsLogEntry.eLogLevel.LOG_LEVEL_TRACE
@@ -392,8 +393,10 @@ Public Class Form1
                     End Select
 
                     colLogEntries.Add(le)
-                    ShowLogItem(le, True, True)
+                    ShowLogItem(le, False, False)
                 End SyncLock
+                updateScrollBarMaximum(colLogDisplayedEntries.Count())
+                CrossRefresh()
             End While
         Catch ex As SystemException
             ' Shown on the UI thread: under Mono a box on this thread hangs beside a dialog there.
@@ -429,6 +432,8 @@ Public Class Form1
             ' Connecting and reading run on their own thread, so a slow connect or a blocking read
             ' does not freeze the window.
             receiveThread = New Thread(AddressOf receiveTask)
+            ' A background thread, so closing the window ends the process and its connection.
+            receiveThread.IsBackground = True
             receiveThread.Start()
         End If
     End Sub
@@ -498,6 +503,9 @@ Public Class Form1
     ''' <remarks></remarks>
     Private Sub DisconnectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisconnectToolStripMenuItem.Click
         disconnect()
+        ' A paused receive thread would never read again; unpaused, it reads from the closed
+        ' socket and ends.
+        blnPauseLogging = False
     End Sub
 
     ''' <summary>
@@ -1306,7 +1314,9 @@ Public Class Form1
                 Return
             Else
                 disconnect()
-                blnPauseLogging = True
+                ' Unpaused, so the receive thread reads from the closed socket and ends, and a
+                ' later connection reads again.
+                blnPauseLogging = False
             End If
         End If
 

@@ -93,6 +93,8 @@ Module TestSupport
         Dim timer As New Timer() With {.Interval = 200}
         AddHandler timer.Tick,
             Sub()
+                ' Not while a message box is open: the dialog under it takes no click.
+                If Application.OpenForms.Cast(Of Form)().Any(Function(frm) frm.GetType().Name = "MessageBoxForm") Then Return
                 For Each frm As Form In Application.OpenForms
                     Dim name = Find(Of ComboBox)(frm, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                     Dim ok = Find(Of Button)(frm, Function(b) b.Text = "Save" OrElse b.Text = "Open")
