@@ -448,9 +448,11 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty
         public void UpdateWhenMethodColumnChanged()
         {
             CheckIfColumnIsValid();
-            // Clearing the remembered name forces UpdateColumnParameters to treat the column as
-            // new and redefine the method phase.
+            // Clearing the remembered names forces UpdateColumnParameters to treat the column as
+            // new and redefine the method phase, and the check at the end of
+            // UpdateControlProperties to reselect verified or custom from the new resin.
             CurrentColumnName = "";
+            ValidatedColumnName = "";
             UpdateControlProperties();
         }
 

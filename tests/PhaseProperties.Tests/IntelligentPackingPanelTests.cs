@@ -1,6 +1,7 @@
 using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
+using CydaTra.UNICORN.API.PhaseAPI;
 using CydaTra.UNICORN.API.StandIn;
 using CydaTra.UNICORN.HIC.PhaseProperties.IntelligentPackingProperty;
 using CydaTra.UNICORN.HIC.PhaseProperties.MethodSettingsProperty;
@@ -221,6 +222,15 @@ public class IntelligentPackingPanelTests
             Assert.False(Find<Label>(panel, "lblIPPhaseNotAllowed").Visible);
             Assert.Contains("Block Consolidate and Compress Bed", method.ToText());
             Assert.Contains("Resin: " + method.System.FindColumn(PackableColumn).Type.MediaName, phase.Information);
+
+            // The same hardware with a resin that is not verified: custom packing is chosen.
+            ColumnInfo packable = method.System.FindColumn(PackableColumn);
+            method.System.Columns.Add(new ColumnInfo { Type = new ColumnTypeData { Name = "Custom 393 ml",
+                HardwareName = packable.Type.HardwareName, MediaName = "Home-made resin", BedHeight = 20 },
+                Technique = packable.Technique, Diameter = 5, Volume = 392.7f, DefaultFlow = 20, LinearFlow = 61.1f });
+            method.SetColumn("Custom 393 ml");
+            method.RaiseColumnListChanged();
+            Assert.True(Find<RadioButton>(panel, "radCustomPackingSettings").Checked);
 
             method.SetColumn(method.System.Column.Name);
             method.RaiseColumnListChanged();
