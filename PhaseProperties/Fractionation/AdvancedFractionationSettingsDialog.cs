@@ -175,9 +175,9 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
         /// <param name="handler">The callback</param>
         public void Init(AdvancedFractionationSettingsData propertySettingsData, IFractionationControlCallback handler)
         {
-            // Events are suppressed while the data and callback are swapped, then the earlier
-            // state is restored. The restore runs after the new callback is set, so it lands on
-            // the new handler, not the old one.
+            // Events are suppressed while the data is swapped, then the earlier state is restored.
+            // The restore runs before the new callback is set, so it lands on the handler whose
+            // state was saved, and the new handler keeps its own.
             bool ignoreEvents = this.IgnoreEvents;
             this.IgnoreEvents = true;
 
@@ -187,8 +187,8 @@ namespace CydaTra.UNICORN.HIC.PhaseProperties.Fractionation
                 this.AdvancedFractionationSettingsData = propertySettingsData;
             }
 
-            this.mCallback = handler;
             this.IgnoreEvents = ignoreEvents;
+            this.mCallback = handler;
         }
 
         /// <summary>
