@@ -122,7 +122,7 @@ Public Class ReceiveTests
         AddHandler timer.Tick,
             Sub()
                 ' As in AnswerFileDialog: not under a message box, such as the one for the lost connection.
-                If Application.OpenForms.Cast(Of Form)().Any(Function(frm) frm.GetType().Name = "MessageBoxForm") Then Return
+                If OpenMessageBoxes().Any() Then Return
                 Dim dlg = Application.OpenForms.OfType(Of frmConnect)().FirstOrDefault(Function(d) d.Visible)
                 If dlg Is Nothing Then Return
                 timer.Stop()

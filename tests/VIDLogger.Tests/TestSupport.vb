@@ -46,7 +46,7 @@ Module TestSupport
         Dim closer As New Timer() With {.Interval = 300}
         AddHandler closer.Tick,
             Sub()
-                For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(frm) frm.GetType().Name = "MessageBoxForm").ToList()
+                For Each box In OpenMessageBoxes()
                     box.Close()
                 Next
             End Sub
@@ -59,6 +59,13 @@ Module TestSupport
         Finally
             Environment.CurrentDirectory = saved
         End Try
+    End Function
+
+    ''' <summary>
+    ''' The message boxes now open (Mono's MsgBox window is a form of its own).
+    ''' </summary>
+    Public Function OpenMessageBoxes() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(frm) frm.GetType().Name = "MessageBoxForm").ToList()
     End Function
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
@@ -94,7 +101,7 @@ Module TestSupport
         AddHandler timer.Tick,
             Sub()
                 ' Not while a message box is open: the dialog under it takes no click.
-                If Application.OpenForms.Cast(Of Form)().Any(Function(frm) frm.GetType().Name = "MessageBoxForm") Then Return
+                If OpenMessageBoxes().Any() Then Return
                 For Each frm As Form In Application.OpenForms
                     Dim name = Find(Of ComboBox)(frm, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                     Dim ok = Find(Of Button)(frm, Function(b) b.Text = "Save" OrElse b.Text = "Open")
